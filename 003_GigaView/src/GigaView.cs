@@ -73,7 +73,7 @@ namespace GigaView
         {
             System.IO.DirectoryInfo myDir = new DirectoryInfo(chatFolderName);
 
-            string directory = chatFolderName.Substring(0, chatFolderName.LastIndexOf("\\"));
+            string directory = chatFolderName.Substring(0, chatFolderName.LastIndexOf(Path.DirectorySeparatorChar));
             WalkDirectoryTree(myDir);
             lblStatus.Text = "Processed " + ChatCount + " chat messages in " + FileCount + " chat log files.";
             // Disabled again afterwards, so another run needs a fresh Browse.
@@ -170,7 +170,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 System.Text.UTF8Encoding utx = new System.Text.UTF8Encoding();
 
                 // Part of the file name is Sender id, then receiver id
-                int LastBackSlash = CONFile.FullName.LastIndexOf("\\");
+                int LastBackSlash = CONFile.FullName.LastIndexOf(Path.DirectorySeparatorChar);
                 int SenderIDFirstUnderScore = CONFile.FullName.IndexOf("_", 0);
                 int ReceiverID = CONFile.FullName.IndexOf("_", SenderIDFirstUnderScore + 1);
                 int SenderID = CONFile.FullName.IndexOf(".", ReceiverID + 1);
