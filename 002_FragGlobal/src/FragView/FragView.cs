@@ -78,7 +78,7 @@ namespace FragView
             openFolderDialog.SelectedPath = UserDir;
             // The preview is cleared before the dialog opens, so the old page stays blank even if
             // the user cancels.
-            webBrowser.Url = null;
+            webBrowser.Navigate("about:blank");
                         
             // Any value other than 1 never reaches 1 when decremented in FileList.BuildList, so 0
             // walks every subfolder level.
@@ -162,7 +162,7 @@ namespace FragView
                 return;
             }
 
-            webBrowser.Url = null;
+            webBrowser.Navigate("about:blank");
             string strFileName;
             int numfiles = 0;
             ArrayList FilesArray = FL._Files;
@@ -208,7 +208,7 @@ namespace FragView
                             // Only the name after the last backslash is shown. For "C:\a\b.htm",
                             // posn is 4 and Substring(5, 5) gives "b.htm". With no backslash, or
                             // one only at index 0, the whole path is used.
-                            int posn = FilesArray[i].ToString().LastIndexOf(@"\",FilesArray[i].ToString().Length);
+                            int posn = FilesArray[i].ToString().LastIndexOf(Path.DirectorySeparatorChar.ToString(),FilesArray[i].ToString().Length);
                             if (posn > 0)
                             {
                                 strFileName = FilesArray[i].ToString().Substring(posn+1, FilesArray[i].ToString().Length-posn-1);
@@ -244,7 +244,7 @@ namespace FragView
                     int posn = 0;
                     for (int i = 0; i < numfiles; i++)
                     {
-                        posn = PathFileArray[i].ToString().LastIndexOf(@"\", PathFileArray[i].ToString().Length);
+                        posn = PathFileArray[i].ToString().LastIndexOf(Path.DirectorySeparatorChar.ToString(), PathFileArray[i].ToString().Length);
                         if (posn > 0)
                         {
                             FileListBox.Items.Add(PathFileArray[i].ToString().Substring(posn + 1, PathFileArray[i].ToString().Length - posn - 1));
@@ -296,7 +296,7 @@ namespace FragView
         private void FilelistBox_SelectedIndexChanged(object sender, EventArgs e)
         {
             string fileinfo = null;
-            webBrowser.Url = null;
+            webBrowser.Navigate("about:blank");
             int index = FileListBox.SelectedIndex;
             // SelectedIndex is -1 when the list is cleared or nothing is selected.
             if (index < 0)
@@ -454,7 +454,7 @@ namespace FragView
                 }
                 else
                 {
-                    int endf = alternate.FileName.LastIndexOf(@"\", alternate.FileName.Length);
+                    int endf = alternate.FileName.LastIndexOf(Path.DirectorySeparatorChar.ToString(), alternate.FileName.Length);
                     if (endf > 0)
                     {
                         SaveDir = alternate.FileName.Substring(0, endf);
