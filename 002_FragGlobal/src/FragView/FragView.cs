@@ -414,7 +414,7 @@ namespace FragView
                 Graphics graph = Graphics.FromImage(bmp);
                 graph.CopyFromScreen(bounds.Left, bounds.Top, 0, 0, bounds.Size);
             }
-            string jpgFile = SaveDir + @"\" + FileName  + ".jpg";
+            string jpgFile = SaveDir + Path.DirectorySeparatorChar + FileName  + ".jpg";
             // SaveNum is reset for each capture and counts the numbered names tried. If
             // "a.htm.jpg" and "a.htm[0].jpg" both exist, the loop stops at "a.htm[1].jpg" with
             // SaveNum at 2.
@@ -423,7 +423,7 @@ namespace FragView
             {
                 numberedFile = FileName;
                 numberedFile = numberedFile + "[" + SaveNum++ + "]";
-                jpgFile = SaveDir + @"\" + numberedFile + ".jpg";
+                jpgFile = SaveDir + Path.DirectorySeparatorChar + numberedFile + ".jpg";
             }
             try
             {
