@@ -17,7 +17,7 @@ Public Class ClsKnownMerge
     ''' Takes a database id, not a list position; an unknown id makes IndexOf return -1, and the
     ''' getter then returns Nothing.
     ''' </summary>
-    Default Public Property Items(ByVal DatabaseId As Integer) As clsKnownMetRecord
+    Default Public Property Item(ByVal DatabaseId As Integer) As clsKnownMetRecord
         Get
             DatabaseId = KnownIndexList.IndexOf(DatabaseId)
             If DatabaseId < 0 Or DatabaseId > ListCount Then Return Nothing
@@ -475,9 +475,9 @@ Public Class ClsKnownMerge
             Percentage = i * (1.0 / ListViewEnd)
             ProgressBar.UpdateProgressBar(Percentage)
 
-            ' The row's Tag is a database id, looked up through the default Items property.
+            ' The row's Tag is a database id, looked up through the default Item property.
             Actual = ListViewControl.Items(i).Tag
-            Me.Items(Actual).WriteToFile(BinaryID)
+            Me.Item(Actual).WriteToFile(BinaryID)
 
             Percentage = i / ListViewEnd
             ProgressBar.UpdateProgressBar(Percentage)
@@ -586,7 +586,7 @@ Public Class ClsKnownMerge
 
     'Reads one tag from the open file FileNo into GetTag
     'Returns -1 on success, 0 on an unknown tag type or a read error
-    Private Function ReadTag(ByRef GetTag As clsTag, _
+    Friend Shared Function ReadTag(ByRef GetTag As clsTag, _
                  Optional ByVal FileNo As Integer = 1) As Integer
 
         ' Any read exception makes the function return 0.

@@ -307,7 +307,7 @@ Public Class ClsPartMet
         Return 0
     End Function
 
-    Default Public Property Items(ByVal DatabaseId As Integer) As ClsPartMetRecord
+    Default Public Property Item(ByVal DatabaseId As Integer) As ClsPartMetRecord
         Get
             ' Out-of-range reads return Nothing instead of throwing. The setter has no such check.
             If DatabaseId < 0 Or DatabaseId > Me.ListCount Then Return Nothing

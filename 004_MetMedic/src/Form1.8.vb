@@ -5,7 +5,6 @@ Partial Friend Class Form1
 
 #Region " Windows Form Designer generated code "
 
-    Public Property IsProcessing() As Boolean
 
 #End Region
 

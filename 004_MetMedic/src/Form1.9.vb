@@ -5,11 +5,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class Form1
 	Inherits System.Windows.Forms.Form
 #Region "Properties"
-	''' <summary>
-	''' This flag is set around long operations so the guarded handlers ignore clicks until the work
-	''' finishes.
-	''' </summary>
-	Public Property IsProcessing() As Boolean
 #End Region
 
 #Region "MnuFriends"

@@ -646,4 +646,16 @@ Module MainModule
         Dim UDPFlags As Integer
     End Structure
 
+    Public Enum BackupMethods
+        NoBackup = 0
+        SingleBackup = 1
+        UniqueBackup = 2
+    End Enum
+
+    Public Enum OutputSfvType
+        m8_3 = 0
+        mLongFN = 1
+        mPath = 2
+    End Enum
+
 End Module

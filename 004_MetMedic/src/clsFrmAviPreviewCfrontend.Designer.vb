@@ -617,6 +617,7 @@ Partial Class clsFrmAviPreviewCfrontend
 	Public WithEvents Label4 As System.Windows.Forms.Label
 	Public WithEvents Label3 As System.Windows.Forms.Label
 	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
+	Public WithEvents Frame1 As System.Windows.Forms.GroupBox
 	Public WithEvents ChkAudioCheck As System.Windows.Forms.CheckBox
 	Public WithEvents ChkAudio As System.Windows.Forms.CheckBox
 	Public WithEvents Command1 As System.Windows.Forms.Button

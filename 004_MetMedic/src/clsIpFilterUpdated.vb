@@ -13,7 +13,7 @@ Public Class ClsIpFilter
     ''' <summary>
     ''' A negative index returns Nothing instead of throwing, and the setter ignores it.
     ''' </summary>
-    Default Public Property Items(ByVal Number As Integer) As clsIpFilterRecord
+    Default Public Property Item(ByVal Number As Integer) As clsIpFilterRecord
         Get
             If Number < 0 Or Number > ListCount Then Return Nothing
             Return IpFilterList.Item(Number)

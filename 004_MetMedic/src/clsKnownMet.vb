@@ -18,7 +18,7 @@ Public Class ClsKnownMet
     ''' Indexed by database id, not list position. Get returns Nothing for an unknown id; Set does
     ''' no such check, so the id must exist.
     ''' </summary>
-    Default Public Property Items(ByVal DatabaseId As Integer) As clsKnownMetRecord
+    Default Public Property Item(ByVal DatabaseId As Integer) As clsKnownMetRecord
         Get
             DatabaseId = KnownIndexList.IndexOf(DatabaseId)
             If DatabaseId < 0 Or DatabaseId > ListCount Then Return Nothing
@@ -551,7 +551,7 @@ Public Class ClsKnownMet
         For I = 0 To Count
             ProgressBar.UpdateProgressBar(I / Count)
             DatabaseId = ListViewControl.Items.Item(I).Tag
-            Me.Items(DatabaseId).WriteToFile(F, Prefs.KnownMetWritePartHistory)
+            Me.Item(DatabaseId).WriteToFile(F, Prefs.KnownMetWritePartHistory)
         Next
         FileClose(F)
         Form1.DefInstance.LogEntry("Known.met: Known.met file saved! It contained " & I & " entries.", , , "Alert..")

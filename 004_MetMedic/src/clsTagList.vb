@@ -31,7 +31,7 @@ Public Class clsTagList
     'in the actual class.
     'It also makes this class easly derrived for the linking dict object in 
     '   clsTagGroup.
-    Default Public Property value(ByVal Ident As Byte)
+    Default Public Property Item(ByVal Ident As Byte)
         'This passes back an object
         '  of varying type... which is ok, since late binding can support this
         '  for other compilers.
