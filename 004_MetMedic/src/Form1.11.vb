@@ -109,7 +109,7 @@ Partial Friend Class Form1
 	' Here we define a function to assist in the showing/not showing of FE areas
 	'-------------------------------------------------------------------------------------------------------------------
 #Region "Define Window Size for given Areas"
-	Private Sub MainToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+	Private Sub MainToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles MainToolBar.ButtonClick
 		If IsProcessing = True Then
 			LogEntry("Toolbar: Disabled while processing..")
 			Exit Sub
@@ -490,12 +490,12 @@ Partial Friend Class Form1
 	' inserts a crlf after each line
 	'=======================================================================================================================================
 #Region "Copy Lines In Log"
-	Private Sub LvLog_ItemClick(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub LvLog_ItemClick(ByVal sender As Object, ByVal e As EventArgs) Handles LvLog.Click
 		'ANY LISTVIEWITEM CAN BE ACCESSED THROUGH LVLOG.ITEMS(n).TEXT OR SUBITEMS(N).TEXT
 		TxtLog.Text = LvLog.SelectedItems(0).SubItems(2).Text
 	End Sub
 
-	Private Sub LvLog_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub LvLog_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LvLog.SelectedIndexChanged
 		Try
 			'ANY LISTVIEWITEM CAN BE ACCESSED THROUGH LVLOG.ITEMS(N).TEXT OR SUBITEMS(N).TEXT
 			TxtLog.Text = LvLog.SelectedItems(0).SubItems(2).Text
@@ -582,7 +582,7 @@ Partial Friend Class Form1
 	End Sub
 
 	' Dealing with Revert on browse
-	Private Sub LvKnownFiles_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub LvKnownFiles_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvKnownFiles.MouseEnter
 		If GrpColoursSpring = True Then
 			GrpColoursSpring = False
 		End If
@@ -681,7 +681,7 @@ Partial Friend Class Form1
 
 #End Region
 
-	Private Sub LvKnownFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub LvKnownFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvKnownFiles.SelectedIndexChanged
 		' Drawing on CreateGraphics is not part of the box's own Paint, so it is lost whenever the
 		' control repaints itself.
 		PaintProgressBarPH(PicMainProgBar.CreateGraphics)

@@ -103,7 +103,7 @@ Partial Friend Class Form1
         BtnKnownPopulateList()
         IsProcessing = False
     End Sub
-    Private Sub LvKnownFiles_DoubleClickItem(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub LvKnownFiles_DoubleClickItem(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LvKnownFiles.DoubleClick
         'generate ed2k link and copy to clipboard
         Dim CurLink As String, MyData As DataObject
         Dim AnE2KLink As String, TempId As Integer
@@ -122,7 +122,7 @@ Partial Friend Class Form1
         Clipboard.SetDataObject(MyData)
         LogEntry("Ed2k link generated and copied to clipboard.", True, False, "Alert..")
     End Sub
-    Private Sub LvKnownFiles_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub LvKnownFiles_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles LvKnownFiles.ColumnClick
         If IsProcessing Then Exit Sub
         IsProcessing = True
 
@@ -155,7 +155,7 @@ Partial Friend Class Form1
 
         IsProcessing = False
     End Sub
-    Private Sub LvKnownFiles_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LvKnownFiles_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvKnownFiles.MouseUp
         UpdateSelCount()
     End Sub
     Private Sub CmbSensitivity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbSensitivity.SelectedIndexChanged

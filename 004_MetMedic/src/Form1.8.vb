@@ -171,7 +171,7 @@ Partial Friend Class Form1
 
     End Sub
 
-    Private Sub LvClients_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub LvClients_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles LvClients.ColumnClick
 
         If IsProcessing = True Then Exit Sub
 
@@ -200,11 +200,11 @@ Partial Friend Class Form1
 
     End Sub
 
-    Private Sub LvClients_MouseUpUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LvClients_MouseUpUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvClients.MouseUp
         UpdateSelCount()
     End Sub
 
-    Private Sub LvClients_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LvClients_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvClients.SelectedIndexChanged
         ' Bulk removals set IsProcessing, so the selection count is not recomputed for every
         ' removed row.
         If IsProcessing = True Then Exit Sub

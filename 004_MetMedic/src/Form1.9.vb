@@ -503,7 +503,7 @@ Partial Friend Class Form1
     End Sub
 
 
-    Private Sub LvDownloads_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub LvDownloads_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles LvDownLoads.ColumnClick
         If IsProcessing Then Exit Sub
 
         Dim Sorter As Object = New ListViewSorter(e.Column, 2)
@@ -528,11 +528,11 @@ Partial Friend Class Form1
         IsProcessing = False
     End Sub
 
-    Private Sub LvDownloads_ItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LvDownloads_ItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LvDownLoads.Click
         PaintProgressBar(Picture1.CreateGraphics, -1, -1)
     End Sub
 
-    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp
         Dim i As Integer = 0
         Dim TempMenu() As Windows.Forms.MenuItem
         Dim Ext As String

@@ -11,8 +11,8 @@ Module MainModule
     ''' <summary>
     ''' Declare without a charset modifier passes strings as ANSI.
     ''' </summary>
-    Declare Function crc32file Lib "FastCrc32.dll" (ByRef FileName As String) As Integer
-    Declare Function TimeFormat Lib "FastCrc32.dll" (ByVal Time_t As Integer, ByRef ReturnBuffer As String) As Integer
+    Declare Function crc32file Lib "FastCrc32.dll" (ByVal FileName As String) As Integer
+    Declare Function TimeFormat Lib "FastCrc32.dll" (ByVal Time_t As Integer, ByVal ReturnBuffer As String) As Integer
     Public MAXPUBKEYSIZE As Integer = 80
 
     Public KnownMetDatabase As ClsKnownMet

@@ -1067,8 +1067,8 @@ Top:
   ''' E.g. "C:\a\b.met" gives "C:\a\".
   ''' </summary>
   Function StripDirFromString(ByVal PathFileName As String) As String
-    'Returns a TRAILING '\'
-    Return System.IO.Path.GetDirectoryName(PathFileName) & "\"
+    'Returns a TRAILING separator ('\' on Windows)
+    Return System.IO.Path.GetDirectoryName(PathFileName) & System.IO.Path.DirectorySeparatorChar
   End Function
   Function StripFileNameFromString(ByVal PathFileName As String) As String
     Return System.IO.Path.GetFileName(PathFileName)
