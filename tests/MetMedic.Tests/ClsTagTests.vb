@@ -4,6 +4,10 @@ Imports System.Text
 ''' <summary>clsTag reads each tag form and writes it back as it was, here through a part.met.</summary>
 Public Class ClsTagTests
 
+    Public Sub New()
+        RunAsProgram()
+    End Sub
+
     Private Shared Sub Name(ByVal W As BinaryWriter, ByVal Text As String)
         W.Write(CShort(Text.Length))
         W.Write(Encoding.ASCII.GetBytes(Text))

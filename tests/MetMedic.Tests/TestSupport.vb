@@ -23,9 +23,10 @@ Friend Module TestSupport
     ''' <summary>
     ''' Makes the command line start with MetMedic.exe, as when the program runs, so that
     ''' Application.StartupPath (the home of MetMedic.ini and log.txt) is ProgramDir and not the
-    ''' test host's folder.
+    ''' test host's folder. StartForm1 and ResetSettings call it; call it first in any other test
+    ''' whose code may log (log.txt) or read settings.
     ''' </summary>
-    Private Sub RunAsProgram()
+    Public Sub RunAsProgram()
         If Application.StartupPath <> ProgramDir Then mono_runtime_set_main_args(1, {Path.Combine(ProgramDir, "MetMedic.exe")})
     End Sub
 
