@@ -11,8 +11,8 @@ Module MainModule
     ''' <summary>
     ''' Declare without a charset modifier passes strings as ANSI.
     ''' </summary>
-    Declare Function crc32file Lib "FastCrc32.dll" (ByRef FileName As String) As Integer
-    Declare Function TimeFormat Lib "FastCrc32.dll" (ByVal Time_t As Integer, ByRef ReturnBuffer As String) As Integer
+    Declare Function crc32file Lib "FastCrc32.dll" (ByVal FileName As String) As Integer
+    Declare Function TimeFormat Lib "FastCrc32.dll" (ByVal Time_t As Integer, ByVal ReturnBuffer As String) As Integer
     Public MAXPUBKEYSIZE As Integer = 80
 
     Public KnownMetDatabase As ClsKnownMet
@@ -645,5 +645,17 @@ Module MainModule
         Dim Version As String
         Dim UDPFlags As Integer
     End Structure
+
+    Public Enum BackupMethods
+        NoBackup = 0
+        SingleBackup = 1
+        UniqueBackup = 2
+    End Enum
+
+    Public Enum OutputSfvType
+        m8_3 = 0
+        mLongFN = 1
+        mPath = 2
+    End Enum
 
 End Module
