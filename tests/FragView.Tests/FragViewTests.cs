@@ -28,7 +28,7 @@ namespace FragView.Tests
         static FragViewTests()
         {
             // The user settings of the test run stay in its own folder.
-            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Path.GetTempPath(), "fragview-settings"));
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Path.GetTempPath(), "fragview-settings-" + Guid.NewGuid().ToString("N")));
         }
 
         public FragViewTests()
