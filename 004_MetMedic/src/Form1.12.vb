@@ -58,7 +58,12 @@ Partial Friend Class Form1
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Prefs = New clsPreferences
         IniFile = New ClsIniFile
+        ' The hidden frames are shown while the settings size the window, so that they take
+        ' its size as the shown one does.
+        Dim Frames() As Control = {FrmClients, FrmDownloads, FrmServer, FrmFriends, FrmIpFilter, FrmRepair, FrmLog}
+        For Each Frame As Control In Frames : Frame.Visible = True : Next
         Prefs.LoadPrefs()
+        For Each Frame As Control In Frames : Frame.Visible = False : Next
 
         IconArray(0) = SystemIcons.Information
         For IconCounter = 1 To 4
