@@ -191,7 +191,7 @@ Partial Friend Class Form1
 		IsProcessing = False
 	End Sub
 	
-	Private Sub lvServer_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvServer.MouseUp
+	Private Sub lvServer_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvServer.MouseUp, LvServer.MouseDown
 		Try
 			UpdateSelCount()
 			If e.Button = System.Windows.Forms.MouseButtons.Right Then
@@ -208,7 +208,7 @@ Partial Friend Class Form1
 
 	Private Sub MnuSmEditDetails_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMenuServerEditDescription.Click
 		Dim NewDescription As String
-		If SelServer < 0 Or SelServer >= LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
 		NewDescription = InputBox("Enter a new description for the server:", "Edit Description", ServerBase(SelServer).Description)
         ' An empty answer, including Cancel, keeps the old description, so a description cannot be
         ' cleared here.

@@ -380,7 +380,9 @@ Partial Friend Class Form1
         ' The string has two characters per requested byte, so 16 bytes build a 32-character
         ' string.
         InputText = StringtoBytes(New String("0", (ExtraBytes * 2)))
-        ClientDatabase.List(RecordId).ExtendedBytes = InputText
+        For RecordId = 1 To ClientDatabase.List.GetUpperBound(0)
+            ClientDatabase.List(RecordId).ExtendedBytes = InputText
+        Next
 
         LogEntry("Clients.met: " & ExtraBytes.ToString & " bytes added to each structure. Make sure this data can be saved. (Right click menu -> Save options", True, False, "Alert..")
 
@@ -505,7 +507,7 @@ Partial Friend Class Form1
             LogEntry("Friends: Processing file. " & FriendCount & " entries...", True, False, "Alert..")
 
             For I = 1 To FriendCount
-                FriendList(I) = RipFriends(1)
+                FriendList(I) = RipFriends(FileHandle)
                 UpdateProgressBar(I / FriendCount)
             Next
 

@@ -29,7 +29,7 @@ Partial Friend Class Form1
                 Result = .ShowDialog
                 If Result <> Windows.Forms.DialogResult.OK Then Result = MsgBox("Cant find file", MsgBoxStyle.Exclamation, "Damn") : Exit Sub
                 NewFileName = .FileName
-                Prefs.PathLastUsedDir = System.IO.Path.GetFullPath(NewFileName)
+                Prefs.PathLastUsedDir = StripDirFromString(NewFileName)
             End With
 
             IsProcessing = True
@@ -105,6 +105,7 @@ Partial Friend Class Form1
                     ' Column 6 holds the FriendList index; save and export read it back to find
                     ' each friend's record, so it must stay in sync with the array.
                     ItemTemp.SubItems.Add(i.ToString)
+                    ItemTemp.Tag = i
                     LvFriends.Items.Add(ItemTemp)
                 Next
             End If

@@ -607,7 +607,7 @@ Top:
       End If
       InitProgressBar(Nothing)
       For I = 1 To DatRecordCount
-        TRecord = RipClient(TmpClientMet.Version, CurClientNo, 0)
+        TRecord = RipClient(TmpClientMet.Version, CurClientNo, TmpExBytes)
         DupFound = False
         ' Fraction of records read so far, from 1 / count up to 1.0.
         Value = CSng(I / DatRecordCount)
@@ -648,9 +648,9 @@ Top:
         & (NewArrayBase + 1).ToString, True, False, "Alert..")
         ' The loaded list is trimmed to the records kept and copied in after the existing entries,
         ' from NewArrayBase + 1 on.
-        ReDim Preserve ClientMetBase.List(NewArrayBase + NewRecordCount + 1)
+        ReDim Preserve ClientMetBase.List(NewArrayBase + NewRecordCount)
         ReDim Preserve TmpClientMet.List(NewRecordCount)
-        TmpClientMet.List.CopyTo(ClientMetBase.List, NewArrayBase + 1)
+        Array.Copy(TmpClientMet.List, 1, ClientMetBase.List, NewArrayBase + 1, NewRecordCount)
       Else
         ' Without merging, the loaded database replaces the passed one, version included.
         ClientMetBase = TmpClientMet
