@@ -718,6 +718,129 @@ Partial Friend Class Form1
         IsProcessing = False
     End Sub
 
+    ''' <summary>
+    ''' Append (CMenuIpFilterAppend) and Append PeerGuardian (CMenuIpFilterAppendPG): the load of
+    ''' BtnIpFilterProcess on a picked file, into the list as it stands.
+    ''' </summary>
+    Private Sub MnuIpFilterAppend_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuIpFilterAppend.Click, CMenuIpFilterAppendPG.Click
+        Dim TmpStr As String
+        Dim PeerGuardian As Boolean = sender Is CMenuIpFilterAppendPG
+        Dim IpFilterfile As StreamReader
+
+        If IsProcessing Then Exit Sub
+        With OpenFileDialog1
+            .Title = If(PeerGuardian, "Locate a PeerGuardian file to Append..", "Locate an IpFilter file to Append..")
+            .Filter = If(PeerGuardian, "PeerGuardian Files (*.P2p;*.Txt)|*.p2p;*.txt", "IpFilter Files (*.Dat;*.Txt)|*.dat;*.txt") & "|All Files (*.*)|*.*"
+            .InitialDirectory = Prefs.PathLastUsedDir
+            .CheckFileExists = True
+            If Not .ShowDialog = DialogResult.OK Then
+                LogEntry("IpFilter: Append Cancelled.", True, False, "Alert..")
+                Exit Sub
+            End If
+            Prefs.PathLastUsedDir = StripDirFromString(.FileName)
+        End With
+        IsProcessing = True
+
+        Try
+            If IpFilterDataBase Is Nothing Then IpFilterDataBase = New ClsIpFilter()
+            IpFilterfile = New StreamReader(OpenFileDialog1.FileName)
+            Do
+                TmpStr = IpFilterfile.ReadLine
+                If TmpStr = Nothing Then Exit Do
+                If PeerGuardian Then IpFilterDataBase.AddPeerGuardianItem(TmpStr) Else IpFilterDataBase.AddItem(TmpStr)
+            Loop
+            PopulateLvIpfilter()
+        Catch
+            LogEntry("IpFilter: Error occured during append.", True, False, "Alert..")
+        End Try
+
+        If Not IpFilterfile Is Nothing Then IpFilterfile.Close()
+        UpdateCount()
+        IsProcessing = False
+    End Sub
+
+    ''' <summary>The first selected range as "IpStart - IpEnd" (CMenuIpFilterClipboardIp) or as its line.</summary>
+    Private Sub MnuIpFilterClipboard_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuIpFilterClipboardIp.Click, CMenuIpFilterClipboardLine.Click
+        Dim TmpStr As String
+        Dim Record As clsIpFilterRecord
+
+        If LvIpFilter.SelectedItems.Count = 0 Then Exit Sub
+        Record = IpFilterDataBase.Item(LvIpFilter.SelectedItems(0).Tag)
+        If sender Is CMenuIpFilterClipboardIp Then
+            TmpStr = SwitchIp64(Record.IpStart) & " - " & SwitchIp64(Record.IpEnd)
+        Else
+            TmpStr = Record.Line
+        End If
+
+        Clipboard.SetDataObject(New DataObject(DataFormats.Text, TmpStr))
+        LogEntry(TmpStr & " copied to clipboard.", True, False, "Alert..")
+    End Sub
+
+    Private Sub MnuIpFilterInvertSelection_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuIpFilterInvertSelection.Click
+        Dim Counter As Integer
+        If IsProcessing Then Exit Sub
+        IsProcessing = True
+        For Counter = 0 To LvIpFilter.Items.Count - 1
+            LvIpFilter.Items(Counter).Selected = Not LvIpFilter.Items(Counter).Selected
+        Next
+        UpdateSelCount()
+        IsProcessing = False
+    End Sub
+
+    ''' <summary>
+    ''' Writes the listed ranges in PeerGuardian form. LinePeerGuardian gives Nothing for a range
+    ''' that is not blocked, and such a range is left out.
+    ''' </summary>
+    Private Sub MnuIpFilterSaveAsPG_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuIpFilterSaveAsPG.Click
+        Dim ItemCount, Counter As Integer
+        Dim FileString, TmpStr As String
+        Dim IpFilterfile As StreamWriter
+
+        If LvIpFilter.Items.Count = 0 Then Exit Sub
+        If IsProcessing Then Exit Sub
+        IsProcessing = True
+
+        Try
+            With SaveFileDialog1
+                .Title = "Choose a name for this Guardian.p2p file."
+                .Filter = "P2p Files (*.P2p)|*.p2p|All Files (*.*)|*.*"
+                .FileName = "guardian.p2p"
+                .InitialDirectory = Prefs.PathLastUsedDir
+                .OverwritePrompt = False
+                If Not .ShowDialog = DialogResult.OK Then
+                    LogEntry("Save Guardian.p2p: Save Canceled", True, False, "Alert..")
+                    Exit Sub
+                End If
+                FileString = .FileName
+                Prefs.PathLastUsedDir = StripDirFromString(.FileName)
+            End With
+
+            If Not BackupFile(FileString) Then
+                LogEntry("Save Guardian.p2p: Backup and consequently Save Process failed or cancelled.", True, False, "Alert..")
+                Exit Sub
+            End If
+
+            IpFilterfile = New StreamWriter(FileString)
+            ProgressBar.InitProgressBar(Nothing)
+            For Counter = 0 To LvIpFilter.Items.Count - 1
+                TmpStr = IpFilterDataBase.Item(LvIpFilter.Items(Counter).Tag).LinePeerGuardian
+                If Not TmpStr Is Nothing Then
+                    IpFilterfile.WriteLine(TmpStr)
+                    ItemCount = ItemCount + 1
+                End If
+                ProgressBar.UpdateProgressBar(Counter / LvIpFilter.Items.Count)
+            Next
+            LogEntry("Save Guardian.p2p: File saved! It contained " & ItemCount & " entries.", True, False, "Alert..")
+
+        Catch
+            LogEntry("Save Guardian.p2p: An error occured during the save process.", True, False, "Alert..")
+        Finally
+            If Not IpFilterfile Is Nothing Then IpFilterfile.Close()
+            IsProcessing = False
+        End Try
+
+    End Sub
+
 #End Region
 
 End Class

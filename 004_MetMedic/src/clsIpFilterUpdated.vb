@@ -231,10 +231,12 @@ Public Class ClsIpFilter
                     'Ranges ending at the same address
                 ElseIf IpEndNew = IpEndOld Then
                     If BlockNew < BlockOld Then
-                        ' Example: old 100-200 and a more severe new 150-200 make old 100-149.
+                        ' Example: old 100-200 and a more severe new 150-200 make old 100-149, and
+                        ' the new range is added separately.
                         OldRecord.IpEnd = IpStartNew - 1
                         OldRecord.HasChanged = True
                         ChangesMade = True
+                        Call AddItem(IpFilterToAdd)
                         If IniVerbose Then Form1.DefInstance.LogEntry("IpFilter Class.Add:  ...|---|.. -> .|=====|.. = .|=|---|.. 1 entry modified, 1 added" & vbNewLine & _
                                                     "Database Range Changed." & vbNewLine & "Database range resized to the added range" & vbNewLine & "Item Adding: " & _
                                                     IpFilterToAdd.Line & vbNewLine & "Database Item: " & IpFilterList.Item(J).line, True, False, "Alert..")
@@ -374,7 +376,7 @@ Public Class ClsIpFilter
 
     Public Function IpsBlocked(ByVal DatabaseId As Integer) As Long
         If DatabaseId < 0 Or DatabaseId > IpFilterList.Count Then Return 0
-        Return IpFilterList.Item(DatabaseId).IpEnd - IpFilterList.Item(DatabaseId).IpStart
+        Return IpFilterList.Item(DatabaseId).IpEnd - IpFilterList.Item(DatabaseId).IpStart + 1
     End Function
 End Class
 
@@ -498,9 +500,9 @@ Public Class clsIpFilterRecord
                 clsDescription = sDescription
 
             Catch
-                ' A line that fails to parse is logged here and the exception goes no further, so
-                ' the caller does not see it.
+                ' A line that fails to parse is logged here and handed on, so AddItem leaves it out.
                 Form1.DefInstance.LogEntry("clsIpFilterRecord.Line.Set: Bad Line.. Not adding it. " & TempLine, True, False, "Alert..")
+                Throw
             End Try
         End Set
     End Property
@@ -555,6 +557,7 @@ Public Class clsIpFilterRecord
 
             Catch
                 Form1.DefInstance.LogEntry("clsIpFilterRecord.LinePeerGuardian.Set: Bad Line.. Not adding it. " & TempLine, True, False, "Alert..")
+                Throw
             End Try
         End Set
 
