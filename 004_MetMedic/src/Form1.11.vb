@@ -491,6 +491,9 @@ Partial Friend Class Form1
 	'=======================================================================================================================================
 #Region "Copy Lines In Log"
 	Private Sub LvLog_ItemClick(ByVal sender As Object, ByVal e As EventArgs) Handles LvLog.Click
+		' Under Mono a right click's button-up arrives after its context menu has closed, when Clear may
+		' have emptied the list.
+		If LvLog.SelectedItems.Count = 0 Then Exit Sub
 		'ANY LISTVIEWITEM CAN BE ACCESSED THROUGH LVLOG.ITEMS(n).TEXT OR SUBITEMS(N).TEXT
 		TxtLog.Text = LvLog.SelectedItems(0).SubItems(2).Text
 	End Sub
