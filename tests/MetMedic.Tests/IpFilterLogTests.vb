@@ -24,14 +24,26 @@ Public Class IpFilterLogTests
         "no colon here" & vbCrLf &
         "Other:005.005.006.000-005.005.005.005" & vbCrLf
 
-    ''' <summary>Starts Form1 on the IpFilter frame with default settings and loads File through Process.</summary>
-    Private Function StartWithFilter(ByVal File As String) As Form1
-        Dim Main As Form1 = StartForm1()
-        ShowFrame(Main, "ipfilter")
-        Main.CmbMainPath.Text = File
-        CallHandler(Main, "BtnIpFilterProcess_Click")
-        Return Main
-    End Function
+    ''' <summary>
+    ''' With fresh settings and the test files in a temp folder, runs Job on Form1 showing the IpFilter
+    ''' frame with ipfilter.dat loaded through Process; After runs once the form is gone.
+    ''' </summary>
+    Private Sub WithFilter(ByVal Job As Action(Of Form1, TempDir), Optional ByVal After As Action(Of TempDir) = Nothing)
+        ResetSettings()
+        Using Temp As New TempDir
+            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
+            File.WriteAllText(Temp.Item("more.dat"), "010.000.001.051 - 010.000.001.060 , 000 , Ten")
+            File.WriteAllText(Temp.Item("guardian.p2p"), GuardianP2p)
+            OnUiThread(Sub()
+                           Dim Main As Form1 = StartForm1()
+                           ShowFrame(Main, "ipfilter")
+                           Main.CmbMainPath.Text = Temp.Item("ipfilter.dat")
+                           CallHandler(Main, "BtnIpFilterProcess_Click")
+                           Job(Main, Temp)
+                       End Sub)
+            If After IsNot Nothing Then After(Temp)
+        End Using
+    End Sub
 
     Private Sub ShowFrame(ByVal Main As Form1, ByVal Tag As String)
         Dim Button As ToolBarButton = Main.MainToolBar.Buttons.Cast(Of ToolBarButton)().First(Function(b) Tag.Equals(b.Tag))
@@ -57,7 +69,14 @@ Public Class IpFilterLogTests
         Return File.ReadAllText(Path.Combine(ProgramDir, "log.txt"))
     End Function
 
-    ''' <summary>Clicks Menu, whose file dialog opens in Folder (Prefs.PathLastUsedDir), and picks Name there.</summary>
+    Private Shared Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    ''' <summary>
+    ''' Clicks Menu, whose file dialog opens in Folder (Prefs.PathLastUsedDir), types Name into the
+    ''' dialog's file name box and presses its Open/Save button.
+    ''' </summary>
     Private Function ThroughFileDialog(ByVal Main As Form1, ByVal Menu As MenuItem, ByVal Folder As String, ByVal Name As String) As List(Of String)
         Prefs.PathLastUsedDir = Folder & Path.DirectorySeparatorChar
         Return WithModalsDismissed(Sub() Menu.PerformClick(),
@@ -72,53 +91,38 @@ Public Class IpFilterLogTests
 
     <Fact>
     Public Sub Process_MergesColoursAndCountsCoverage()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           Assert.Equal({"010.000.000.000-010.000.001.050 000 Ten, Ten more",
-                                         "192.168.000.000-192.168.000.009 200 Home",
-                                         "192.168.000.010-192.168.000.020 050 Inner",
-                                         "192.168.000.021-192.168.000.255 200 Home",
-                                         "001.001.001.001-001.001.001.010 100 Commented",
-                                         "172.016.000.000-172.016.000.199 010 Left, Right"}, Rows(Main))
-                           Assert.Equal(Color.DarkBlue, Row(Main, "010.000.000.000").ForeColor)
-                           Assert.Equal(Color.DarkRed, Row(Main, "192.168.000.010").ForeColor)
-                           Assert.Equal(Color.DarkGreen, Row(Main, "192.168.000.021").ForeColor)
-                           Assert.Equal(Color.Gray, Row(Main, "001.001.001.001").ForeColor)
-                           Assert.Equal("6", Main.PanelCount.Text)
-                           ' Blocked (below 127): 307 + 11 + 10 (the comment) + 200, of 528 + 10 + 235.
-                           Assert.Contains(Main.LvLog.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(2).Text.Contains(": 528 IpsBlocked. 68.3% of the ips accounted for."))
-                           Assert.False(Main.IsProcessing)
-                       End Sub)
-            Assert.Contains("Bad Line.. Not adding it. this is a bad line", LogTxt())
-        End Using
+        WithFilter(Sub(Main, Temp)
+                       Assert.Equal({"010.000.000.000-010.000.001.050 000 Ten, Ten more",
+                                     "192.168.000.000-192.168.000.009 200 Home",
+                                     "192.168.000.010-192.168.000.020 050 Inner",
+                                     "192.168.000.021-192.168.000.255 200 Home",
+                                     "001.001.001.001-001.001.001.010 100 Commented",
+                                     "172.016.000.000-172.016.000.199 010 Left, Right"}, Rows(Main))
+                       Assert.Equal(Color.DarkBlue, Row(Main, "010.000.000.000").ForeColor)
+                       Assert.Equal(Color.DarkRed, Row(Main, "192.168.000.010").ForeColor)
+                       Assert.Equal(Color.DarkGreen, Row(Main, "192.168.000.021").ForeColor)
+                       Assert.Equal(Color.Gray, Row(Main, "001.001.001.001").ForeColor)
+                       Assert.Equal("6", Main.PanelCount.Text)
+                       ' Blocked (below 127): 307 + 11 + 10 (the comment) + 200, of 528 + 10 + 235.
+                       Assert.Contains(Main.LvLog.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(2).Text.Contains(": 528 IpsBlocked. 68.3% of the ips accounted for."))
+                       Assert.False(Main.IsProcessing)
+                   End Sub,
+                   Sub(Temp) Assert.Contains("Bad Line.. Not adding it. this is a bad line", LogTxt()))
     End Sub
 
     <Fact>
     Public Sub SelectByIp_SelectsTheRangesHoldingIt()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           WithModalsDismissed(Sub() CallHandler(Main, "MnuIpFilterSelectIp_Click"),
-                               Function(Dialog)
-                                   Dim Box As TextBox = AllControls(Dialog).OfType(Of TextBox)().First()
-                                   Box.Text = "192.168.0.20"
-                                   AllControls(Dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
-                                   Return True
-                               End Function)
-                           Assert.Equal({"192.168.000.010"}, Main.LvIpFilter.SelectedItems.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
-                           Assert.Equal("1", Main.PanelSelCount.Text)
-                       End Sub)
-        End Using
+        WithFilter(Sub(Main, Temp)
+                       WithModalsDismissed(Sub() Main.CMenuIpFilterSelectIp.PerformClick(),
+                           Function(Dialog)
+                               AllControls(Dialog).OfType(Of TextBox)().First().Text = "192.168.0.20"
+                               AllControls(Dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                               Return True
+                           End Function)
+                       Assert.Equal({"192.168.000.010"}, Main.LvIpFilter.SelectedItems.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+                       Assert.Equal("1", Main.PanelSelCount.Text)
+                   End Sub)
     End Sub
-
-    Private Shared Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
-        Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
 
     <Fact>
     Public Sub EnterNew_AddsAValidRangeAndRefusesAnIncompleteOne()
@@ -126,9 +130,9 @@ Public Class IpFilterLogTests
         OnUiThread(Sub()
                        Dim Main As Form1 = StartForm1()
                        ShowFrame(Main, "ipfilter")
-                       IpFilterDataBase = Nothing
+                       IpFilterDataBase = Nothing ' as at a program start, before any file was loaded
                        Dim Clamped As String = Nothing
-                       WithModalsDismissed(Sub() CallHandler(Main, "MnuIpFilterEnterNew_Click"),
+                       WithModalsDismissed(Sub() Main.CMenuIpFilterEnterNew.PerformClick(),
                            Function(Dialog)
                                Dim Add As clsFrmIpFilterAdd = DirectCast(Dialog, clsFrmIpFilterAdd)
                                Add.TxtIpStart1.Text = "300"
@@ -144,7 +148,7 @@ Public Class IpFilterLogTests
                        Assert.Equal("1", Main.PanelCount.Text)
 
                        Dim StillOpen As Boolean
-                       WithModalsDismissed(Sub() CallHandler(Main, "MnuIpFilterEnterNew_Click"),
+                       WithModalsDismissed(Sub() Main.CMenuIpFilterEnterNew.PerformClick(),
                            Function(Dialog)
                                Dim Add As clsFrmIpFilterAdd = DirectCast(Dialog, clsFrmIpFilterAdd)
                                Add.TxtIpStart1.Text = "11" : Add.TxtIpStart2.Text = "1" : Add.TxtIpStart3.Text = "2"
@@ -161,84 +165,77 @@ Public Class IpFilterLogTests
 
     <Fact>
     Public Sub RemoveSelected_TakesTheRowsAndCounts()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           SelectOnly(Main, "192.168.000.000", "192.168.000.021")
-                           CallHandler(Main, "MnuIpFilterRemoveSelected_Click")
-                           Assert.Equal(4, Main.LvIpFilter.Items.Count)
-                           Assert.DoesNotContain(Main.LvIpFilter.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(3).Text = "Home")
-                           Assert.Equal("4", Main.PanelCount.Text)
-                           Assert.Equal("0", Main.PanelSelCount.Text)
-                           Assert.Equal("IpFilter: 2 items removed.", Main.StatusBar1.Panels(0).Text)
-                       End Sub)
-        End Using
+        WithFilter(Sub(Main, Temp)
+                       SelectOnly(Main, "192.168.000.000", "192.168.000.021")
+                       Main.CMenuIpFilterRemoveSelected.PerformClick()
+                       Assert.Equal(4, Main.LvIpFilter.Items.Count)
+                       Assert.DoesNotContain(Main.LvIpFilter.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(3).Text = "Home")
+                       Assert.Equal("4", Main.PanelCount.Text)
+                       Assert.Equal("0", Main.PanelSelCount.Text)
+                       Assert.Equal("IpFilter: 2 items removed.", Main.StatusBar1.Panels(0).Text)
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub SaveIpFilterDat_LoadsBackTheSame()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           Dim Before As String() = Rows(Main)
-                           Assert.Single(ThroughFileDialog(Main, Main.CMenuIpFilterSaveAsIPf, Temp.Folder, "saved.dat"))
-                           Main.CmbMainPath.Text = Temp.Item("saved.dat")
-                           CallHandler(Main, "BtnIpFilterProcess_Click")
-                           Assert.Equal(Before, Rows(Main))
-                       End Sub)
-            Assert.Contains("# 001.001.001.001 - 001.001.001.010 , 100 , Commented", File.ReadAllLines(Temp.Item("saved.dat")))
-        End Using
+        WithFilter(Sub(Main, Temp)
+                       Dim Before As String() = Rows(Main)
+                       Assert.Single(ThroughFileDialog(Main, Main.CMenuIpFilterSaveAsIPf, Temp.Folder, "saved.dat"))
+                       Main.CmbMainPath.Text = Temp.Item("saved.dat")
+                       CallHandler(Main, "BtnIpFilterProcess_Click")
+                       Assert.Equal(Before, Rows(Main))
+                   End Sub,
+                   Sub(Temp) Assert.Contains("# 001.001.001.001 - 001.001.001.010 , 100 , Commented", File.ReadAllLines(Temp.Item("saved.dat"))))
     End Sub
 
     <Fact>
-    Public Sub AppendBoth_AddsToTheLoadedList()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            File.WriteAllText(Temp.Item("more.dat"), "010.000.001.051 - 010.000.001.060 , 000 , Ten")
-            File.WriteAllText(Temp.Item("guardian.p2p"), GuardianP2p)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           ThroughFileDialog(Main, Main.CMenuIpFilterAppend, Temp.Folder, "more.dat")
-                           Assert.Equal("010.000.000.000-010.000.001.060 000 Ten, Ten more", Rows(Main)(0))
-                           Assert.Equal(6, Main.LvIpFilter.Items.Count)
-                           ThroughFileDialog(Main, Main.CMenuIpFilterAppendPG, Temp.Folder, "guardian.p2p")
-                           Assert.Equal({"001.002.003.000-001.002.003.255 000 Org: one", "005.005.005.005-005.005.006.000 000 Other"}, Rows(Main).Skip(6).ToArray())
-                           Assert.Equal("8", Main.PanelCount.Text)
-                       End Sub)
-            Assert.Contains("Bad Line.. Not adding it. no colon here", LogTxt())
-        End Using
+    Public Sub AppendIpFilter_MergesIntoTheLoadedList()
+        WithFilter(Sub(Main, Temp)
+                       ThroughFileDialog(Main, Main.CMenuIpFilterAppend, Temp.Folder, "more.dat")
+                       Assert.Equal("010.000.000.000-010.000.001.060 000 Ten, Ten more", Rows(Main)(0))
+                       Assert.Equal(6, Main.LvIpFilter.Items.Count)
+                   End Sub)
     End Sub
 
     <Fact>
-    Public Sub ClipboardInvertAndSaveAsPeerGuardian()
-        ResetSettings()
-        Using Temp As New TempDir
-            File.WriteAllText(Temp.Item("ipfilter.dat"), IpFilterDat)
-            OnUiThread(Sub()
-                           Dim Main As Form1 = StartWithFilter(Temp.Item("ipfilter.dat"))
-                           SelectOnly(Main, "192.168.000.010")
-                           Main.CMenuIpFilterClipboardIp.PerformClick()
-                           Assert.Equal("192.168.000.010 - 192.168.000.020", Clipboard.GetText())
-                           Main.CMenuIpFilterClipboardLine.PerformClick()
-                           Assert.Equal("192.168.000.010 - 192.168.000.020 , 050 , Inner", Clipboard.GetText())
+    Public Sub AppendPeerGuardian_AddsItsRangesBlocked()
+        WithFilter(Sub(Main, Temp)
+                       ThroughFileDialog(Main, Main.CMenuIpFilterAppendPG, Temp.Folder, "guardian.p2p")
+                       Assert.Equal({"001.002.003.000-001.002.003.255 000 Org: one", "005.005.005.005-005.005.006.000 000 Other"}, Rows(Main).Skip(6).ToArray())
+                       Assert.Equal("8", Main.PanelCount.Text)
+                   End Sub,
+                   Sub(Temp) Assert.Contains("Bad Line.. Not adding it. no colon here", LogTxt()))
+    End Sub
 
-                           Main.CMenuIpFilterInvertSelection.PerformClick()
-                           Assert.Equal(5, Main.LvIpFilter.SelectedItems.Count)
-                           Assert.False(Row(Main, "192.168.000.010").Selected)
-                           Assert.Equal("5", Main.PanelSelCount.Text)
+    <Fact>
+    Public Sub Clipboard_CopiesTheRangeOrItsLine()
+        WithFilter(Sub(Main, Temp)
+                       SelectOnly(Main, "192.168.000.010")
+                       Main.CMenuIpFilterClipboardIp.PerformClick()
+                       Assert.Equal("192.168.000.010 - 192.168.000.020", Clipboard.GetText())
+                       Main.CMenuIpFilterClipboardLine.PerformClick()
+                       Assert.Equal("192.168.000.010 - 192.168.000.020 , 050 , Inner", Clipboard.GetText())
+                   End Sub)
+    End Sub
 
-                           ThroughFileDialog(Main, Main.CMenuIpFilterSaveAsPG, Temp.Folder, "guardian.p2p")
-                       End Sub)
-            Assert.Equal({"Ten, Ten more:010.000.000.000-010.000.001.050",
-                          "Inner:192.168.000.010-192.168.000.020",
-                          "Commented:001.001.001.001-001.001.001.010",
-                          "Left, Right:172.016.000.000-172.016.000.199"}, File.ReadAllLines(Temp.Item("guardian.p2p")))
-        End Using
+    <Fact>
+    Public Sub InvertSelection_SelectsTheOthersAndCounts()
+        WithFilter(Sub(Main, Temp)
+                       SelectOnly(Main, "192.168.000.010")
+                       Main.CMenuIpFilterInvertSelection.PerformClick()
+                       Assert.Equal(5, Main.LvIpFilter.SelectedItems.Count)
+                       Assert.False(Row(Main, "192.168.000.010").Selected)
+                       Assert.Equal("5", Main.PanelSelCount.Text)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsPeerGuardian_WritesTheBlockedRanges()
+        WithFilter(Sub(Main, Temp) ThroughFileDialog(Main, Main.CMenuIpFilterSaveAsPG, Temp.Folder, "saved.p2p"),
+                   Sub(Temp) Assert.Equal({"Ten, Ten more:010.000.000.000-010.000.001.050",
+                                           "Inner:192.168.000.010-192.168.000.020",
+                                           "Commented:001.001.001.001-001.001.001.010",
+                                           "Left, Right:172.016.000.000-172.016.000.199"}, File.ReadAllLines(Temp.Item("saved.p2p"))))
     End Sub
 
     <Fact>
