@@ -67,7 +67,8 @@ Public Class ClsPartMet
         ' the default colour.
         If CatLoaded And Prefs.ListColourDownloads = True Then 'set the colour.. esp on loadup
             Try
-                TmpLi.ForeColor = Color.FromArgb(SwapRB(CategoryList(PM.Catagory).Color))
+                ' A Category.ini colour has no alpha byte, so it is made opaque.
+                TmpLi.ForeColor = Color.FromArgb(255, Color.FromArgb(SwapRB(CategoryList(PM.Catagory).Color)))
             Catch
             End Try
         End If

@@ -532,7 +532,9 @@ Partial Friend Class Form1
         PaintProgressBar(Picture1.CreateGraphics, -1, -1)
     End Sub
 
-    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp
+    ' Also run on MouseDown: under Mono the context menu opens, and a chosen item runs, before
+    ' the MouseUp of the right-click that opened it.
+    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp, LvDownLoads.MouseDown
         Dim i As Integer = 0
         Dim TempMenu() As Windows.Forms.MenuItem
         Dim Ext As String
