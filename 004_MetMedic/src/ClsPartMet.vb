@@ -181,13 +181,12 @@ Public Class ClsPartMet
             Dim parts() As String = IO.Directory.GetFiles(PartMetDirectory, "*.part")
             For x = 0 To parts.GetUpperBound(0)
                 tmpPartMet = parts(x)
-                ' The expected met name is the .part path plus ".met". Lowercasing does not affect
-                ' the existence checks on Windows' case-insensitive file system.
-                Dim tmpPartMetNoPart As String = parts(x).ToLower & ".met"
+                ' The expected met name is the .part path plus ".met".
+                Dim tmpPartMetNoPart As String = parts(x) & ".met"
                 foundmet = IO.File.Exists(tmpPartMetNoPart)
                 ' Only non-empty .part files that have no .part.met next to them count as orphans.
                 If foundmet = False And FileLen(tmpPartMet) > 0 Then
-                    Dim tmpPartMetBak As String = parts(x).ToLower & ".met.bak"
+                    Dim tmpPartMetBak As String = parts(x) & ".met.bak"
                     If IO.File.Exists(tmpPartMetBak) Then
                         Dim BakpartMetRec As New ClsPartMetRecord
                         Result = BakpartMetRec.LoadfromFile(tmpPartMetBak)

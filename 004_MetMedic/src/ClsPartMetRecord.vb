@@ -744,7 +744,7 @@ Public Class ClsPartMetRecord
         Return True
     End Function
     Private Function GapEdit_VerifyGap(ByVal NewGap As clsGap) As Boolean
-        Dim tmpFileSize As Long = NumberOperations.CIntLng(clsFileSize)
+        Dim tmpFileSize As Long = FileSize
         Dim i As Integer
         Dim yGap As clsGap
 

@@ -128,12 +128,11 @@ Partial Friend Class Form1
 
         ' This handler finds the record through the row's Tag. The others index PartMetDatabase
         ' with SelDownload directly.
-        RecTmp = PartMetDatabase.Item(LvDownLoads.Items.Item(SelDownload).Tag)
+        RecTmp = PartMetDatabase.Item(LvDownLoads.Items.Item(SelDownloadList).Tag)
 
         Target = RecTmp.Path
-        ' Lowercasing lets the replace match any case. Windows paths are not case-sensitive, so
-        ' the lowered path still finds the file.
-        TargetTmp = Target.ToLower.Replace(".part.met", ".part")
+        ' The .part beside it: the path without its ".met".
+        TargetTmp = Target.Substring(0, Target.Length - 4)
 
         'Confirm, blow away file
         Result = MessageBox.Show("Are you sure you want to delete " & RecTmp.FileName & "?", "Confirm action.", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
@@ -159,7 +158,7 @@ Partial Friend Class Form1
             End If
 
             'If all went well remove item from listbox..
-            LvDownLoads.Items.Item(SelDownload).Remove()
+            LvDownLoads.Items.Item(SelDownloadList).Remove()
 
         Catch Fnf As FileNotFoundException
             Result = MessageBox.Show("One of the files not found. Try locating and manually deleting.", Fnf.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -307,7 +306,7 @@ Partial Friend Class Form1
                 LvDownLoads.Items(CInt(PartFilePath(Counter))).SubItems(8).Text = TmpStr
 
                 'We dont write our part.met file just yet.
-                PartMetDatabase.SetPartFileName(TmpStr, Counter)
+                PartMetDatabase.SetPartFileName(TmpStr, Selected.Item(Counter))
             End If
 
         Next

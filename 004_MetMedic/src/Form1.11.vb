@@ -360,7 +360,8 @@ Partial Friend Class Form1
 			' CLng throws on text that is not a number. The Catch then leaves TxtIp unchanged.
 			StoreIp = NumberOperations.ByteSwap(CLng(TxtId.Text))
 
-			If StoreIp <= &HFFFFFF Then
+			' A low Id is an Id up to &HFFFFFF, as BtnIpId_Click marks it.
+			If CLng(TxtId.Text) <= &HFFFFFF Then
 				TxtIp.Text = NumberOperations.SwitchIp64(StoreIp) & " (Low Id!!)"
 			Else
 				TxtIp.Text = NumberOperations.SwitchIp64(StoreIp)

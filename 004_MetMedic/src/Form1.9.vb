@@ -375,7 +375,8 @@ Partial Friend Class Form1
                                 p = (1 / FileLen) * a
                                 Call UpdateProgressBar(p)
 
-                                If a + 4096 > FileLen Then BlockSensitivity = 4096 - (FileLen - a) - 1
+                                ' The last block holds only the whole words left before the end of the file.
+                                If a + 4096 > FileLen Then BlockSensitivity = (FileLen - a + 1) \ 4 - 1 : ReDim BlockRead(BlockSensitivity)
 
                                 'now read the whole hash
                                 FileGet(Fnum, BlockRead, a, False, False)

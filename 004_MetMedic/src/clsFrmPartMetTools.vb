@@ -267,8 +267,7 @@ Public Class clsFrmPartMetTools
         If indx < 0 Or indx > PartMetDatabase.ListCount Then Exit Sub
         GapNum = CInt(LvGaps.SelectedItems(0).Tag)
 
-        ' The current values of gap GapNum are only the defaults. The values entered are passed to
-        ' GapEdit_Add like a new gap.
+        ' The current values of gap GapNum are the defaults, and the values entered replace it.
         strTemp = InputBox("Enter Gap Start (File Offset in decimal bytes, prefix with 0x for hex):", "Add new Gap: Start", PartMetDatabase(indx).Gaps.Item(GapNum).start).ToLower.Trim
         If strTemp.StartsWith("0x") Then strTemp = strTemp.Replace("0x", "&h")
         Try
@@ -285,7 +284,7 @@ Public Class clsFrmPartMetTools
             Exit Sub
         End Try
 
-        PartMetDatabase(indx).GapEdit_Add(Gap)
+        PartMetDatabase(indx).GapEdit_Replace(GapNum, Gap)
         RefreshGapList()
     End Sub
 
