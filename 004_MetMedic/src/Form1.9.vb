@@ -376,7 +376,8 @@ Partial Friend Class Form1
                                 p = (1 / FileLen) * a
                                 Call UpdateProgressBar(p)
 
-                                If a + 4096 > FileLen Then BlockSensitivity = 4096 - (FileLen - a) - 1
+                                ' The last block holds only the whole words left before the end of the file.
+                                If a + 4096 > FileLen Then BlockSensitivity = (FileLen - a + 1) \ 4 - 1 : ReDim BlockRead(BlockSensitivity)
 
                                 'now read the whole hash
                                 FileGet(Fnum, BlockRead, a, False, False)
@@ -533,7 +534,9 @@ Partial Friend Class Form1
         PaintProgressBar(Picture1.CreateGraphics, -1, -1)
     End Sub
 
-    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp
+    ' Also run on MouseDown: under Mono the context menu opens, and a chosen item runs, before
+    ' the MouseUp of the right-click that opened it.
+    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp, LvDownLoads.MouseDown
         Dim i As Integer = 0
         Dim TempMenu() As Windows.Forms.MenuItem
         Dim Ext As String
