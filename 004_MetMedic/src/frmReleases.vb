@@ -192,8 +192,9 @@ Public Class frmReleases
 
     Private Sub ThreadTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         Form1.DefInstance.LogEntry("ThreadTimer_Tick: " & ThreadClass.GetState.ToString, True, False, "Alert..")
-        ' The download result is read only after the worker thread has stopped.
-        If ThreadClass.GetState = System.Threading.ThreadState.Stopped Then
+        ' The download result is read only after the worker thread has stopped. The worker aborts
+        ' itself at its end, so Stopped may come with AbortRequested.
+        If (ThreadClass.GetState And System.Threading.ThreadState.Stopped) = System.Threading.ThreadState.Stopped Then
             ThreadTimer.Stop()
             ThreadTimer.Dispose()
             PopulateWindow(ThreadHttpUrl, ThreadClass.DownloadedData, True)
