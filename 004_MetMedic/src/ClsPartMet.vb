@@ -175,7 +175,7 @@ Public Class ClsPartMet
         Dim PartMets() As String = IO.Directory.GetFiles(PartMetDirectory, "*.part.met")
         Dim CatLoaded As Boolean
         Dim x As Integer
-        If IniCheckForOrphanedDownloads Then
+        If Prefs.DownloadsCheckForOrphaned Then
             Dim foundmet As Boolean = False
             Dim parts() As String = IO.Directory.GetFiles(PartMetDirectory, "*.part")
             For x = 0 To parts.GetUpperBound(0)

@@ -464,7 +464,8 @@ Module MainModule
 
         Try
 
-            WebAddress = "http://203.0.113.10/tools.example/versioncheck.php"
+            ' The page's address is the setting VersionCheckAddress in MetMedic.ini's [Options].
+            WebAddress = IniFile.ReadIniString("Options", "VersionCheckAddress", "http://203.0.113.10/tools.example/versioncheck.php")
             WebClient = New System.Net.WebClient
             ByteResults = WebClient.DownloadData(WebAddress)
             Results = System.Text.Encoding.ASCII.GetString(ByteResults)

@@ -396,7 +396,7 @@ Public Class clsPreferences
         ' Threshold is a Byte, so the stored value must fit 0 to 255. The default is 127.
         IpFilterBlockThreshold = IniFile.ReadIniByte("Options", "IpFilterBlockThreshold", 127)
 
-        IniCheckForOrphanedDownloads = IniFile.ReadIniBool("Options", "CheckForOrphanedDownloads", True)
+        DownloadsCheckForOrphaned = IniFile.ReadIniBool("Options", "CheckForOrphanedDownloads", True)
 
         'TIME FORMATTING
         'time
@@ -516,6 +516,7 @@ Public Class clsPreferences
         IniFile.WriteIni("Options", "IpFilterHandleDupes", clsIpFilterHandleDupes)
         IniFile.WriteIni("Options", "IpFilterMergeNeighboringItems", clsIpFilterMergeNeighboringItems)
         IniFile.WriteIni("Options", "IpFilterBlockThreshold", clsIpFilterBlockThershold)
+        IniFile.WriteIni("Options", "CheckForOrphanedDownloads", clsCheckForOrphanedDownloads)
         IniFile.WriteIni("Options", "WriteFloatTags", clsWriteFloatTags)
 
         'FORMATTING SAVE

@@ -34,6 +34,7 @@ Partial Class FrmOptions
     Friend WithEvents TxtTimeTemplate As System.Windows.Forms.TextBox
     Friend WithEvents RdoTimeCustom As System.Windows.Forms.RadioButton
     Friend WithEvents RdoTimeDefault As System.Windows.Forms.RadioButton
+    Friend WithEvents PnlTimeFormat As System.Windows.Forms.Panel
     Public WithEvents Frame2 As System.Windows.Forms.GroupBox
     Public WithEvents OptFileSize2 As System.Windows.Forms.RadioButton
     Public WithEvents OptFileSize0 As System.Windows.Forms.RadioButton
@@ -168,6 +169,7 @@ Partial Class FrmOptions
         Me.TxtTimeTemplate = New System.Windows.Forms.TextBox()
         Me.RdoTimeCustom = New System.Windows.Forms.RadioButton()
         Me.RdoTimeDefault = New System.Windows.Forms.RadioButton()
+        Me.PnlTimeFormat = New System.Windows.Forms.Panel()
         Me.lbltimecustom = New System.Windows.Forms.Label()
         Me.lbltimedefault = New System.Windows.Forms.Label()
         Me.Label27 = New System.Windows.Forms.Label()
@@ -543,8 +545,9 @@ Partial Class FrmOptions
         Me.Frame2.Controls.Add(Me.OptFileSize0)
         Me.Frame2.Controls.Add(Me.OptFileSize1)
         Me.Frame2.Controls.Add(Me.TxtTimeTemplate)
-        Me.Frame2.Controls.Add(Me.RdoTimeCustom)
-        Me.Frame2.Controls.Add(Me.RdoTimeDefault)
+        Me.Frame2.Controls.Add(Me.PnlTimeFormat)
+        Me.PnlTimeFormat.Controls.Add(Me.RdoTimeCustom)
+        Me.PnlTimeFormat.Controls.Add(Me.RdoTimeDefault)
         Me.Frame2.Controls.Add(Me.lbltimecustom)
         Me.Frame2.Controls.Add(Me.lbltimedefault)
         Me.Frame2.Controls.Add(Me.Label27)
@@ -651,9 +654,14 @@ Partial Class FrmOptions
         Me.TxtTimeTemplate.TabIndex = 2
         Me.TxtTimeTemplate.Text = ""
         '
+        'PnlTimeFormat: the time buttons' own group, apart from the file size buttons
+        '
+        Me.PnlTimeFormat.Location = New System.Drawing.Point(16, 100)
+        Me.PnlTimeFormat.Size = New System.Drawing.Size(64, 36)
+        '
         'RdoTimeCustom
         '
-        Me.RdoTimeCustom.Location = New System.Drawing.Point(16, 120)
+        Me.RdoTimeCustom.Location = New System.Drawing.Point(0, 20)
         Me.RdoTimeCustom.Name = "RdoTimeCustom"
         Me.RdoTimeCustom.Size = New System.Drawing.Size(64, 16)
         Me.RdoTimeCustom.TabIndex = 1
@@ -661,7 +669,7 @@ Partial Class FrmOptions
         '
         'RdoTimeDefault
         '
-        Me.RdoTimeDefault.Location = New System.Drawing.Point(16, 100)
+        Me.RdoTimeDefault.Location = New System.Drawing.Point(0, 0)
         Me.RdoTimeDefault.Name = "RdoTimeDefault"
         Me.RdoTimeDefault.Size = New System.Drawing.Size(64, 16)
         Me.RdoTimeDefault.TabIndex = 0
