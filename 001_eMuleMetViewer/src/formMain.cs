@@ -38,13 +38,16 @@ namespace eMuleMetViewer
             // Registers the window for WM_DROPFILES, which WndProc handles. Without it, dropping a
             // file on the window does nothing.
             WinAPI.DragAcceptFiles(Handle, 1);
-            // Sizes these columns to their caption width.
+            // Sizes these columns to their caption width. Mono measures the items too, which a
+            // virtual list refuses; the list is still empty, so this runs outside virtual mode.
+            lvList.VirtualMode = false;
             lvList.Columns[2 ].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
             lvList.Columns[6 ].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
             lvList.Columns[7 ].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
             lvList.Columns[8 ].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
             lvList.Columns[9 ].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
             lvList.Columns[13].AutoResize(ColumnHeaderAutoResizeStyle.HeaderSize);
+            lvList.VirtualMode = true;
             // The designer captions carry "(UTC)". This replaces them according to the current
             // setting.
             SetListColumnText();
