@@ -165,7 +165,8 @@ namespace eMuleMetViewer
             formSettings
                 frm = new formSettings();
             if (frm.ShowDialog() == DialogResult.OK)
-              { lvList.Items.Clear();
+              { // A virtual list holds no items of its own (Mono refuses Clear on one).
+                if (!lvList.VirtualMode) lvList.Items.Clear();
                 lvList.VirtualListSize = 0;
                 SetListColumnText();
                 UpdateControlActivation(); }
