@@ -197,7 +197,7 @@ Public Class OptionsNewsAboutTests
                     {"9.9", "This program is out of date"}, {"", "There was an internet error"}}
                 For Each Entry As KeyValuePair(Of String, String) In Cases
                     File.WriteAllText(Page, "<html>MetMedic v" & Entry.Key & "<br></html>")
-                    File.WriteAllText(Path.Combine(ProgramDir, "MetMedic.ini"), "[Options]" & vbLf & "VersionCheckAddress=http://127.0.0.1:" &
+                    File.WriteAllText(Path.Combine(ProgramDir, "MetMedic.ini"), "[Options]" & vbLf & "VerboseLogOutput=0" & vbLf & "VersionCheckAddress=http://127.0.0.1:" &
                                       If(Entry.Key.Length = 0, Dead, Server.Port) & "/versioncheck.php" & vbLf)
                     File.Delete(Path.Combine(ProgramDir, "log.txt"))
                     Dim Boxes As New List(Of String)
