@@ -60,6 +60,8 @@ Friend Module TestSupport
         RunAsProgram()
         File.Delete(Path.Combine(ProgramDir, "MetMedic.ini"))
         File.Delete(Path.Combine(ProgramDir, "log.txt"))
+        ' The previewer list lives as long as the process, as in a fresh start it begins empty.
+        Previewer = New clsPreviewer
     End Sub
 
     ''' <summary>
