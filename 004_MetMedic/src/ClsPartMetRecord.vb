@@ -783,6 +783,8 @@ Public Class ClsPartMetRecord
         clsHashSet = KnownMet.HashSet
         clsHashCount = CShort(KnownMet.HashSet.Count) '
         clsTagCount = KnownMet.TagCount '
+        ' The numbered tags (name, size, type...) are what WriteToFile writes.
+        clsNewTagList = KnownMet.clsNewTagList
 
         clsFileName = KnownMet.FileName ' = 1 'PT_Name
         '''Omgaan met grote bestanden: 2 unsigned integer words:

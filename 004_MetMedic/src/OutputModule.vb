@@ -293,6 +293,7 @@ Module OutputModule
 		End If
 
 		streamTxtOut = New IO.StreamWriter(strFileName)
+		streamTxtOut.NewLine = vbCrLf
 
 		' Writes one ed2k link per line, using GenerateEd2kLink with spaces turned into dots.
 		For intCounter = 0 To (Form1.DefInstance.LvKnownFiles.Items.Count - 1)
@@ -347,6 +348,7 @@ Module OutputModule
 		End If
 
 		streamTxtOut = New IO.StreamWriter(strFileName)
+		streamTxtOut.NewLine = vbLf
 
 		For intCounter = 0 To (Form1.DefInstance.LvKnownFiles.Items.Count - 1)
 
@@ -434,7 +436,7 @@ Module OutputModule
 			streamTxtOut.WriteLine("    <td>" & System.Net.WebUtility.HtmlEncode(KnownMetDatabase.Item(KnownRef).FileType) & "</td>")
 			streamTxtOut.WriteLine("    <td>" & BytestoString(KnownMetDatabase.Item(KnownRef).Hash) & "</td>")
 			streamTxtOut.WriteLine("    <td>" & Format_Number(KnownMetDatabase.Item(KnownRef).statRequested, 0) & "</td>")
-			streamTxtOut.WriteLine("    <td>" & Format_Number(KnownMetDatabase.Item(KnownRef).statRequested, 0) & "</td>")
+			streamTxtOut.WriteLine("    <td>" & Format_Number(KnownMetDatabase.Item(KnownRef).statAccepted, 0) & "</td>")
 			streamTxtOut.WriteLine("    <td>" & Format_Number(KnownMetDatabase.Item(KnownRef).statTransferred, 0) & "</td>")
 
 			streamTxtOut.WriteLine("  </tr>" & vbCrLf)

@@ -37,9 +37,9 @@ Module ProgressBar
         tmpStartColour = Color.FromArgb(Prefs.ProgressColourStart)
         tmpEndColour = Color.FromArgb(Prefs.ProgressColourEnd)
         ' A difference is negative when a channel falls from the start colour to the end colour.
-        DiffR = tmpEndColour.R - tmpStartColour.R
-        DiffG = tmpEndColour.G - tmpStartColour.G
-        DiffB = tmpEndColour.B - tmpStartColour.B
+        DiffR = CInt(tmpEndColour.R) - tmpStartColour.R
+        DiffG = CInt(tmpEndColour.G) - tmpStartColour.G
+        DiffB = CInt(tmpEndColour.B) - tmpStartColour.B
     End Sub
 
     ''' <summary>

@@ -551,7 +551,7 @@ Public Class ClsKnownMet
         For I = 0 To Count
             ProgressBar.UpdateProgressBar(I / Count)
             DatabaseId = ListViewControl.Items.Item(I).Tag
-            Me.Item(DatabaseId).WriteToFile(F, Prefs.KnownMetWritePartHistory)
+            Me.Item(DatabaseId).WriteToFile(F, Not Prefs.KnownMetWritePartHistory)
         Next
         FileClose(F)
         Form1.DefInstance.LogEntry("Known.met: Known.met file saved! It contained " & I & " entries.", , , "Alert..")

@@ -236,10 +236,10 @@ Public Class clsKnownMetRecord
         lvi.SubItems.Add(NumberOperations.FormatTime(clsTime, -1))
         ' A string compared with Nothing is also equal to "", so an empty format shows the type
         ' alone.
-        If clsFileFormat = Nothing Then
+        If FileFormat = Nothing Then
             lvi.SubItems.Add(MetFile.GetFileType(FileName))
         Else
-            lvi.SubItems.Add(MetFile.GetFileType(FileName) & " (" & clsFileFormat & ")")
+            lvi.SubItems.Add(MetFile.GetFileType(FileName) & " (" & FileFormat & ")")
         End If
         lvi.SubItems.Add(clsUnknownTags.Count)
         lvi.SubItems.Add(NumberOperations.Format_Number(clsPartHistory.Count, 0))
