@@ -65,7 +65,7 @@ Module ThreadModule
                     If tmpRec.Md5 = vbNullString Then
                         FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating MD5 on:" & tmpRec.FileName & vbNewLine
                         TimeIn = GetTickCount
-                        KnownMetDatabase.SetChecksumMD5(MetId, MD5.MD5File(FileName).ToUpper)
+                        KnownMetDatabase.SetChecksumMD5(MetId, MD5.MD5File(FileName))
                         ' Elapsed milliseconds, so ticks 5000 in and 7500 out give 2500.
                         TimeIn = GetTickCount - TimeIn
 
