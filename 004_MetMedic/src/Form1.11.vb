@@ -360,7 +360,8 @@ Partial Friend Class Form1
 			' CLng throws on text that is not a number. The Catch then leaves TxtIp unchanged.
 			StoreIp = NumberOperations.ByteSwap(CLng(TxtId.Text))
 
-			If StoreIp <= &HFFFFFF Then
+			' A low Id is an Id up to &HFFFFFF, as BtnIpId_Click marks it.
+			If CLng(TxtId.Text) <= &HFFFFFF Then
 				TxtIp.Text = NumberOperations.SwitchIp64(StoreIp) & " (Low Id!!)"
 			Else
 				TxtIp.Text = NumberOperations.SwitchIp64(StoreIp)
@@ -491,6 +492,9 @@ Partial Friend Class Form1
 	'=======================================================================================================================================
 #Region "Copy Lines In Log"
 	Private Sub LvLog_ItemClick(ByVal sender As Object, ByVal e As EventArgs) Handles LvLog.Click
+		' Under Mono a right click's button-up arrives after its context menu has closed, when Clear may
+		' have emptied the list.
+		If LvLog.SelectedItems.Count = 0 Then Exit Sub
 		'ANY LISTVIEWITEM CAN BE ACCESSED THROUGH LVLOG.ITEMS(n).TEXT OR SUBITEMS(N).TEXT
 		TxtLog.Text = LvLog.SelectedItems(0).SubItems(2).Text
 	End Sub

@@ -29,7 +29,7 @@ Partial Friend Class Form1
                 Result = .ShowDialog
                 If Result <> Windows.Forms.DialogResult.OK Then Result = MsgBox("Cant find file", MsgBoxStyle.Exclamation, "Damn") : Exit Sub
                 NewFileName = .FileName
-                Prefs.PathLastUsedDir = System.IO.Path.GetFullPath(NewFileName)
+                Prefs.PathLastUsedDir = StripDirFromString(NewFileName)
             End With
 
             IsProcessing = True
@@ -105,6 +105,7 @@ Partial Friend Class Form1
                     ' Column 6 holds the FriendList index; save and export read it back to find
                     ' each friend's record, so it must stay in sync with the array.
                     ItemTemp.SubItems.Add(i.ToString)
+                    ItemTemp.Tag = i
                     LvFriends.Items.Add(ItemTemp)
                 Next
             End If
@@ -375,7 +376,8 @@ Partial Friend Class Form1
                                 p = (1 / FileLen) * a
                                 Call UpdateProgressBar(p)
 
-                                If a + 4096 > FileLen Then BlockSensitivity = 4096 - (FileLen - a) - 1
+                                ' The last block holds only the whole words left before the end of the file.
+                                If a + 4096 > FileLen Then BlockSensitivity = (FileLen - a + 1) \ 4 - 1 : ReDim BlockRead(BlockSensitivity)
 
                                 'now read the whole hash
                                 FileGet(Fnum, BlockRead, a, False, False)
@@ -532,7 +534,9 @@ Partial Friend Class Form1
         PaintProgressBar(Picture1.CreateGraphics, -1, -1)
     End Sub
 
-    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp
+    ' Also run on MouseDown: under Mono the context menu opens, and a chosen item runs, before
+    ' the MouseUp of the right-click that opened it.
+    Private Sub LvDownloads_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LvDownLoads.MouseUp, LvDownLoads.MouseDown
         Dim i As Integer = 0
         Dim TempMenu() As Windows.Forms.MenuItem
         Dim Ext As String
