@@ -38,7 +38,7 @@ Module ThreadModule
         Else
             ITCount = Form1.DefInstance.LvKnownFiles.Items.Count
         End If
-        FormChecksum.Invoke(Sub() FormChecksum.ProgressBar1.Maximum = ITCount)
+        FormChecksum.ProgressBar1.Maximum = ITCount
 
         Dim i As Integer
         For i = 0 To ITCount - 1
@@ -63,7 +63,7 @@ Module ThreadModule
                     ' Only empty checksums are generated. Existing ones are logged and leave the
                     ' statistics untouched.
                     If tmpRec.Md5 = vbNullString Then
-                        FormChecksum.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating MD5 on:" & tmpRec.FileName & vbNewLine)
+                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating MD5 on:" & tmpRec.FileName & vbNewLine
                         TimeIn = GetTickCount
                         KnownMetDatabase.SetChecksumMD5(MetId, MD5.MD5File(FileName))
                         ' Elapsed milliseconds, so ticks 5000 in and 7500 out give 2500.
@@ -76,7 +76,7 @@ Module ThreadModule
                         CrcStatFileCount = CrcStatFileCount + 1
                         AddHashSetmd5(tmpRec.Hash, tmpRec.Md5)
                     Else
-                        FormChecksum.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "MD5 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine)
+                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "MD5 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine
                     End If
                 End If
                 'generate Crc32 if requested
@@ -86,7 +86,7 @@ Module ThreadModule
                 End If
                 If Form1.DefInstance.CMenuKmetChecksumCrc32.Checked Then
                     If tmpRec.Crc32 = vbNullString Then
-                        FormChecksum.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating Crc32 on:" & tmpRec.FileName & vbNewLine)
+                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating Crc32 on:" & tmpRec.FileName & vbNewLine
                         TimeIn = GetTickCount
                         KnownMetDatabase.SetChecksumCrc(MetId, MD5.GenerateCrc32(FileName))
                         TimeIn = GetTickCount - TimeIn
@@ -95,14 +95,14 @@ Module ThreadModule
                         CrcStatBytesC = CrcStatBytesC + tmpRec.FileSize
                         AddHashSetCrc(tmpRec.Hash, tmpRec.Crc32)
                     Else
-                        FormChecksum.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Crc32 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine)
+                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Crc32 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine
                     End If
                 End If
 
             End If
 
             ' Set for every row, including skipped ones.
-            FormChecksum.Invoke(Sub() FormChecksum.ProgressBar1.Value = i)
+            FormChecksum.ProgressBar1.Value = i
             DoEventsLoop.DoEvnts()
 
         Next i

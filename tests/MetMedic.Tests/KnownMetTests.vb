@@ -151,12 +151,24 @@ Public Class KnownMetTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Controls(x)))
     End Function
 
-    ''' <summary>Starts the checksum dialog's thread and closes the dialog once it reports done.</summary>
+    ''' <summary>
+    ''' Starts the checksum dialog's thread and waits for it without painting (the thread writes
+    ''' the dialog's text boxes itself, which Mono's painting may not meet at the same time), then
+    ''' closes the dialog once it shows Done.
+    ''' </summary>
     Private Shared Function RunChecksums() As Func(Of Form, Boolean)
         Dim started As Boolean
         Return Function(fm)
                    Dim btn As Button = Member(fm, "BtnStartStop")
-                   If Not started Then started = True : btn.PerformClick() : Return False
+                   If Not started Then
+                       started = True
+                       btn.PerformClick()
+                       For i = 1 To 200
+                           If CrcThreadStatus = 2 Then Exit For
+                           Threading.Thread.Sleep(50)
+                       Next
+                       Return False
+                   End If
                    If btn.Text <> "Done." Then Return False
                    fm.Close()
                    Return True
@@ -422,13 +434,13 @@ Public Class KnownMetTests
     Public Sub Sfv_ThreeNameModes()
         Run(Sub()
             LoadKnown()
-            Prefs.OutputSfvAutomatic = True
+            Prefs.OutputSfvAutomatic = False
             Prefs.OutputSfvSelectedOnly = False
             Dim sum = Crc(P("incoming/Movie One.avi"))
             Dim lines As New List(Of String)
             For Each mode In {"8_3", "LongFN", "Path"}
                 CallHandler(F, "MnuKmetOutSfvOptions" & mode & "_Click")
-                Click("MnuKmetOutSfv_Click", Function(fm) False)
+                Click("MnuKmetOutSfv_Click", RunChecksums())
                 lines.Add(File.ReadAllLines(P("out/MySharedFiles.sfv")).First(Function(l) l.EndsWith(sum)))
             Next
             Assert.Equal({"MOVIEONE.AVI " & sum, "Movie One.avi " & sum, P("incoming") & "\Movie One.avi " & sum}, lines.ToArray())
@@ -511,6 +523,92 @@ Public Class KnownMetTests
             Assert.Equal({"Movie One.avi", "song.mp3", "missing.iso", "partial.zip", "other.bin"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
             LoadKnown(P("out/right.met"))
             Assert.Equal({"Movie One.avi", "notes.txt"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            End Sub)
+    End Sub
+#End Region
+
+#Region "Rules"
+    ''' <summary>Loads a known.met of one record of Tags; the record, or Nothing when the reader failed.</summary>
+    Private Function Rip(ByVal Tags As Byte()(), Optional ByVal TagCount As Integer = -1) As clsKnownMetRecord
+        Dim Bytes = Rec(1, H("r"), Tags)
+        If TagCount >= 0 Then Array.Copy(BitConverter.GetBytes(TagCount), 0, Bytes, 22, 4)
+        WriteMet(P("rec.met"), Bytes)
+        Dim Db As New ClsKnownMet
+        Db.LoadFile(P("rec.met"))
+        Return If(Db.RealCount = 1, Db.Item(Db.GetDatabaseTag(0)), Nothing)
+    End Function
+
+    <Fact>
+    Public Sub RecordReader_TagCases()
+        Run(Sub()
+                Dim R = Rip({S(1, "a.mp3"), D(2, 5), Named("ARTIST", "Band"), Named("title", "T"), Named("album", "Al"), Named("bitrate", 128),
+                             Named("length", "4:05"), Ph(&H70, 0, 1), Ph(&H71, 0, 2), Ph(&H72, 0, 9), Ph(&H72, 1, 4), Named("odd", 7), Fl(&H30, 2.5)})
+                Assert.NotNull(R)
+                Assert.Equal({"Band", "T", "Al"}, {R.Media_Artist, R.Media_Title, R.Media_Album})
+                Assert.Equal({128, 245}, {R.Media_Bitrate, R.Media_Length})
+                ' A count tag completes an entry with the latest start and finish seen.
+                Assert.Equal(2, R.PartHistory.Count)
+                Assert.Equal({1, 2, 4}, {R.PartHistory(2).Start, R.PartHistory(2).Finish, R.PartHistory(2).Count})
+                Assert.Equal(9, R.PartHistoryPeakCount)
+                Assert.Equal("odd", R.UnknownTags(1).String1.ToString)
+                Assert.Equal(CSng(2.5), R.clsNewTagList(&H30))
+                Assert.Equal(3603, Rip({Named("length", "1:00:03")}).Media_Length)
+                ' Failures: a length that is no number, a tag count out of range, an unknown tag type.
+                Assert.Null(Rip({Named("length", "x")}))
+                Assert.Null(Rip({S(1, "a")}, 100001))
+                Assert.Null(Rip({New Byte() {9, 1, 0, 1}}))
+            End Sub)
+    End Sub
+
+    Private Shared Function Item(ByVal Name As String, ByVal Hash As String, ByVal Exists As Boolean, ByVal Time As Integer, ByVal Requested As Integer) As clsKnownMetRecord
+        Dim R As New clsKnownMetRecord
+        R.clsNewTagList.Add(New clsTag(1, Name))
+        R.clsNewTagList.Add(New clsTag(&H51, Requested))
+        R.Hash = Hash : R.FileExists = Exists : R.time = Time : R.Path = If(Exists, "/p/" & Name, "")
+        Return R
+    End Function
+
+    <Fact>
+    Public Sub DuplicateDetection_FlagsAndMerges()
+        Run(Sub()
+            Dim Db As New ClsKnownMet
+            Db.AddItem(Item("a", "h1", False, 1, 1)) : Db.AddItem(Item("b", "h1", False, 2, 1))
+            Assert.True(Db.Item(1).MissingHasDupes AndAlso Db.Item(2).MissingIsDupe)
+            Db.AddItem(Item("c", "h2", True, 1, 1)) : Db.AddItem(Item("d", "h2", True, 2, 1))
+            Assert.True(Db.Item(3).HasDupes AndAlso Db.Item(4).ExistingDupe AndAlso Not Db.Item(4).IsDupe)
+            Db.AddItem(Item("e", "h3", True, 1, 1)) : Db.AddItem(Item("e", "h3", True, 1, 1))
+            Assert.True(Db.Item(5).HasDupes AndAlso Db.Item(6).IsDupe)
+            Assert.Equal(6, Db.RealCount)
+            ' Merging folds the added record into the stored one: path of the existing file, newest time, summed stats.
+            Dim M As New ClsKnownMet With {.MergeDupes = True}
+            M.AddItem(Item("f", "h4", False, 5, 2)) : M.AddItem(Item("g", "h4", True, 9, 3))
+            Assert.Equal(1, M.RealCount)
+            Assert.Equal({"/p/g", "9", "5"}, {M.Item(1).Path, CStr(M.Item(1).time), CStr(M.Item(1).statRequested)})
+            Assert.True(M.Item(1).FileExists AndAlso M.Item(1).HasDupes)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BackupMethods_NoneSingleUniqueAndCancel()
+        Run(Sub()
+                Dim Target = P("out/k.met")
+                For Method = 0 To 2
+                    File.WriteAllText(Target, "old" & Method)
+                    Prefs.BackupMethod = Method
+                    Assert.True(MetFile.BackupFile(Target))
+                    Assert.False(File.Exists(Target))
+                Next
+                Assert.Equal("old1", File.ReadAllText(P("out/k.MetMedicBackup.met")))
+                Dim Unique = Directory.GetFiles(P("out"), "k.MetMedicBackup.*.met").Single()
+                Assert.Equal("old2", File.ReadAllText(Unique))
+                Assert.Equal(2, Directory.GetFiles(P("out")).Length)
+                ' With the nag on, Cancel keeps the file and stops the save.
+                File.WriteAllText(Target, "keep")
+                Prefs.BackupShowNag = True
+                Pending.Enqueue(Press("Cancel"))
+                Assert.False(MetFile.BackupFile(Target))
+                Assert.Equal("keep", File.ReadAllText(Target))
+                Assert.True(File.Exists(P("out/k.met")) AndAlso Not MetFile.BackupFile(P("out/none.met")) = False)
             End Sub)
     End Sub
 #End Region
