@@ -304,10 +304,11 @@ Public Class clsKnownMetRecord
         For ctr2 = 0 To clsNewTagList.clsTagArray.Count - 1
             ' Only tags whose WriteTag returns True are counted, so the patched count matches the
             ' bytes written.
-            If clsNewTagList.clsTagArray(ctr2).WriteTag(FileNo) Then ctr += 1
+            ' Float tags (type 4) are left out when the Write Float tags option is off.
+            If (clsNewTagList.clsTagArray(ctr2).Type <> clsTag.MTypes.Type_Float Or Prefs.OptionsWriteFloatTags) AndAlso clsNewTagList.clsTagArray(ctr2).WriteTag(FileNo) Then ctr += 1
         Next
         For ctr2 = 1 To clsUnknownTags.Count
-            If clsUnknownTags(ctr2).writetag(FileNo) Then ctr += 1
+            If (clsUnknownTags(ctr2).Type <> clsTag.MTypes.Type_Float Or Prefs.OptionsWriteFloatTags) AndAlso clsUnknownTags(ctr2).writetag(FileNo) Then ctr += 1
         Next
 
         If Not ExcludePartHistory Then

@@ -65,7 +65,6 @@ Public Class clsTag
                         MetFile.WriteTag(String1, Dword1, FileNo)
                     End If
                 Case MTypes.Type_Float
-                    If Not Prefs.OptionsWriteFloatTags Then Return False
                     If Length = 1 Then
                         FilePut(FileNo, Type)
                         FilePut(FileNo, Length)

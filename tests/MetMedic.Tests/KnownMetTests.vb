@@ -17,7 +17,7 @@ Public Class KnownMetTests
     Private ReadOnly Errors As New List(Of Exception)
 
     Public Sub New()
-        RunAsProgram()
+        ResetSettings()
         For Each sd In {"emule", "incoming", "cat1", "shared", "temp", "out"}
             Directory.CreateDirectory(P(sd))
         Next
@@ -91,6 +91,9 @@ Public Class KnownMetTests
     Private Function Row(ByVal fileName As String) As ListViewItem
         Return Lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = fileName)
     End Function
+    Private Function Names() As String()
+        Return Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+    End Function
     Private Sub SelectOnly(ParamArray names() As String)
         For Each i As ListViewItem In Lv.Items
             i.Selected = names.Contains(i.Text)
@@ -123,20 +126,12 @@ Public Class KnownMetTests
     Private Shared Function Press(ParamArray captions() As String) As Func(Of Form, Boolean)
         Return Function(fm)
                    For Each c In captions
-                       Dim b = Buttons(fm).FirstOrDefault(Function(x) x.Text.Replace("&", "") = c)
+                       Dim b = Controls(fm).OfType(Of Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = c)
                        If b IsNot Nothing Then b.PerformClick() : Return True
                    Next
                    If fm.AcceptButton IsNot Nothing Then fm.AcceptButton.PerformClick() : Return True
                    Return False
                End Function
-    End Function
-    Private Shared Function Buttons(ByVal c As Control) As IEnumerable(Of Button)
-        Dim l As New List(Of Button)
-        For Each x As Control In c.Controls
-            If TypeOf x Is Button Then l.Add(x)
-            l.AddRange(Buttons(x))
-        Next
-        Return l
     End Function
 
     ''' <summary>Types a full path into a file dialog's name box and accepts it.</summary>
@@ -152,28 +147,22 @@ Public Class KnownMetTests
     End Function
 
     ''' <summary>
-    ''' Starts the checksum dialog's thread and waits for it without painting (the thread writes
-    ''' the dialog's text boxes itself, which Mono's painting may not meet at the same time), then
-    ''' closes the dialog once it shows Done.
+    ''' The checksum dialog's job through its own handlers (Load, Start, the timer's finish), not
+    ''' shown: its thread writes the dialog's text boxes itself, which Mono's painting of a shown
+    ''' dialog may meet halfway.
     ''' </summary>
-    Private Shared Function RunChecksums() As Func(Of Form, Boolean)
-        Dim started As Boolean
-        Return Function(fm)
-                   Dim btn As Button = Member(fm, "BtnStartStop")
-                   If Not started Then
-                       started = True
-                       btn.PerformClick()
-                       For i = 1 To 200
-                           If CrcThreadStatus = 2 Then Exit For
-                           Threading.Thread.Sleep(50)
-                       Next
-                       Return False
-                   End If
-                   If btn.Text <> "Done." Then Return False
-                   fm.Close()
-                   Return True
-               End Function
-    End Function
+    Private Shared Sub HashAll()
+        FormChecksum = New clsFrmChecksum(False, False)
+        CallHandler(FormChecksum, "clsFrmChecksum_Load")
+        CallHandler(FormChecksum, "BtnStartStop_Click")
+        For i = 1 To 200
+            If CrcThreadStatus = 2 Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        CallHandler(FormChecksum, "Timer1_Tick")
+        Assert.Equal("Done.", FormChecksum.BtnStartStop.Text)
+        FormChecksum.Dispose()
+    End Sub
     Private Shared Function Hex(ByVal file As String) As String
         Return BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(IO.File.ReadAllBytes(file))).Replace("-", "")
     End Function
@@ -313,10 +302,10 @@ Public Class KnownMetTests
             LoadKnown()
             SelectOnly("notes.txt", "song.mp3")
             Click("MnuKmetRemoveSelected_Click")
-            Assert.Equal({"Movie One.avi", "missing.iso", "missing copy.iso", "partial.zip"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Movie One.avi", "missing.iso", "missing copy.iso", "partial.zip"}, Names())
             SelectOnly("missing.iso", "partial.zip")
             Click("MnuKmetRemoveNotSelected_Click")
-            Assert.Equal({"missing.iso", "partial.zip"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"missing.iso", "partial.zip"}, Names())
             Click("MenuKmetClear_Click")
             Assert.Equal(0, Lv.Items.Count)
             Assert.Equal(0, KnownMetDatabase.RealCount)
@@ -342,7 +331,7 @@ Public Class KnownMetTests
             LoadKnown()
             Click("MnuKmetSaveKMet_Click")
             LoadKnown(P("out/known.met"))
-            Assert.Equal({"Movie One.avi", "song.mp3", "notes.txt", "missing.iso", "missing copy.iso", "partial.zip"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Movie One.avi", "song.mp3", "notes.txt", "missing.iso", "missing copy.iso", "partial.zip"}, Names())
             Assert.Equal("2", Row("notes.txt").SubItems(9).Text)
             Assert.Equal(3723, KnownMetDatabase.Item(CInt(Row("song.mp3").Tag)).Media_Length)
             Assert.Equal(CSng(1.5), KnownMetDatabase.Item(CInt(Row("missing.iso").Tag)).clsNewTagList(&H99))
@@ -367,9 +356,9 @@ Public Class KnownMetTests
             LoadKnown()
             Click("MnuKmetAutoSplit_Click")
             LoadKnown(P("out/Known_found.met"))
-            Assert.Equal({"Movie One.avi", "song.mp3", "notes.txt", "partial.zip"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Movie One.avi", "song.mp3", "notes.txt", "partial.zip"}, Names())
             LoadKnown(P("out/Known_missing.met"))
-            Assert.Equal({"missing.iso", "missing copy.iso"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"missing.iso", "missing copy.iso"}, Names())
             End Sub)
     End Sub
 
@@ -394,7 +383,7 @@ Public Class KnownMetTests
     Public Sub Checksums_HashFilesAndKeepThemInTheHashSet()
         Run(Sub()
             LoadKnown()
-            Click("MnuKmetGenChkSum_Click", RunChecksums())
+            HashAll()
             Dim movie = KnownMetDatabase.Item(CInt(Row("Movie One.avi").Tag))
             Assert.Equal(Hex(P("incoming/Movie One.avi")), ToHex(movie.Md5))
             Assert.Equal(Crc(P("incoming/Movie One.avi")), ToHex(movie.Crc32))
@@ -435,12 +424,16 @@ Public Class KnownMetTests
         Run(Sub()
             LoadKnown()
             Prefs.OutputSfvAutomatic = False
+            HashAll()
             Prefs.OutputSfvSelectedOnly = False
             Dim sum = Crc(P("incoming/Movie One.avi"))
             Dim lines As New List(Of String)
             For Each mode In {"8_3", "LongFN", "Path"}
                 CallHandler(F, "MnuKmetOutSfvOptions" & mode & "_Click")
-                Click("MnuKmetOutSfv_Click", RunChecksums())
+                Click("MnuKmetOutSfv_Click", Function(fm)
+                                                 fm.Close()
+                                                 Return True
+                                             End Function)
                 lines.Add(File.ReadAllLines(P("out/MySharedFiles.sfv")).First(Function(l) l.EndsWith(sum)))
             Next
             Assert.Equal({"MOVIEONE.AVI " & sum, "Movie One.avi " & sum, P("incoming") & "\Movie One.avi " & sum}, lines.ToArray())
@@ -520,9 +513,9 @@ Public Class KnownMetTests
             Assert.Equal("Movie One.avi", focusAfterLeftKey)
             Assert.Equal("Movie One.avi", focusAfterPageDown)
             LoadKnown(P("out/left.met"))
-            Assert.Equal({"Movie One.avi", "song.mp3", "missing.iso", "partial.zip", "other.bin"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Movie One.avi", "song.mp3", "missing.iso", "partial.zip", "other.bin"}, Names())
             LoadKnown(P("out/right.met"))
-            Assert.Equal({"Movie One.avi", "notes.txt"}, Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Movie One.avi", "notes.txt"}, Names())
             End Sub)
     End Sub
 #End Region
