@@ -23,7 +23,7 @@ Module ThreadModule
     ' 4 = stopping - When it is processing the request to be aborted
 
     Public Sub ProcessCheckSum()
-        If IniVerbose Then Form1.DefInstance.LogEntry("ThreadModule: Thread started and running.", , , "Alert..")
+        If IniVerbose Then Form1.DefInstance.Invoke(Sub() Form1.DefInstance.LogEntry("ThreadModule: Thread started and running.", , , "Alert.."))
         ' Any other value set from outside makes the loop exit at the next check, either before
         ' MD5 or before Crc32 of a file. A hash already running is finished first.
         CrcThreadStatus = 1
@@ -38,7 +38,7 @@ Module ThreadModule
         Else
             ITCount = Form1.DefInstance.LvKnownFiles.Items.Count
         End If
-        FormChecksum.ProgressBar1.Maximum = ITCount
+        Form1.DefInstance.Invoke(Sub() FormChecksum.ProgressBar1.Maximum = ITCount)
 
         Dim i As Integer
         For i = 0 To ITCount - 1
@@ -55,7 +55,7 @@ Module ThreadModule
 
                 'generate MD5 if requested
                 If CrcThreadStatus <> 1 Then
-                    If IniVerbose Then Form1.DefInstance.LogEntry("ThreadModule: Thread abort requested, before Md5 section.", , , "Alert..")
+                    If IniVerbose Then Form1.DefInstance.Invoke(Sub() Form1.DefInstance.LogEntry("ThreadModule: Thread abort requested, before Md5 section.", , , "Alert.."))
                     Exit For
                 End If
                 FileName = tmpRec.Path & tmpRec.FileName
@@ -63,7 +63,7 @@ Module ThreadModule
                     ' Only empty checksums are generated. Existing ones are logged and leave the
                     ' statistics untouched.
                     If tmpRec.Md5 = vbNullString Then
-                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating MD5 on:" & tmpRec.FileName & vbNewLine
+                        Form1.DefInstance.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating MD5 on:" & tmpRec.FileName & vbNewLine)
                         TimeIn = GetTickCount
                         KnownMetDatabase.SetChecksumMD5(MetId, MD5.MD5File(FileName))
                         ' Elapsed milliseconds, so ticks 5000 in and 7500 out give 2500.
@@ -76,17 +76,17 @@ Module ThreadModule
                         CrcStatFileCount = CrcStatFileCount + 1
                         AddHashSetmd5(tmpRec.Hash, tmpRec.Md5)
                     Else
-                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "MD5 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine
+                        Form1.DefInstance.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "MD5 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine)
                     End If
                 End If
                 'generate Crc32 if requested
                 If CrcThreadStatus <> 1 Then
-                    If IniVerbose Then Form1.DefInstance.LogEntry("ThreadModule: Thread abort requested, between Md5 and Crc32 sections.", , , "Alert..")
+                    If IniVerbose Then Form1.DefInstance.Invoke(Sub() Form1.DefInstance.LogEntry("ThreadModule: Thread abort requested, between Md5 and Crc32 sections.", , , "Alert.."))
                     Exit For
                 End If
                 If Form1.DefInstance.CMenuKmetChecksumCrc32.Checked Then
                     If tmpRec.Crc32 = vbNullString Then
-                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating Crc32 on:" & tmpRec.FileName & vbNewLine
+                        Form1.DefInstance.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Generating Crc32 on:" & tmpRec.FileName & vbNewLine)
                         TimeIn = GetTickCount
                         KnownMetDatabase.SetChecksumCrc(MetId, MD5.GenerateCrc32(FileName))
                         TimeIn = GetTickCount - TimeIn
@@ -95,19 +95,19 @@ Module ThreadModule
                         CrcStatBytesC = CrcStatBytesC + tmpRec.FileSize
                         AddHashSetCrc(tmpRec.Hash, tmpRec.Crc32)
                     Else
-                        FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Crc32 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine
+                        Form1.DefInstance.Invoke(Sub() FormChecksum.TxtLog.Text = FormChecksum.TxtLog.Text & "Crc32 already in hashset. (" & CStr(i) & "/" & CStr(ITCount) & ") file:" & KnownMetDatabase(MetId).FileName & vbNewLine)
                     End If
                 End If
 
             End If
 
             ' Set for every row, including skipped ones.
-            FormChecksum.ProgressBar1.Value = i
+            Form1.DefInstance.Invoke(Sub() FormChecksum.ProgressBar1.Value = i)
             DoEventsLoop.DoEvnts()
 
         Next i
 
-        If IniVerbose Then Form1.DefInstance.LogEntry("ThreadModule: Thread finished work and going to sleep.", , , "Alert..")
+        If IniVerbose Then Form1.DefInstance.Invoke(Sub() Form1.DefInstance.LogEntry("ThreadModule: Thread finished work and going to sleep.", , , "Alert.."))
         CrcThreadStatus = 2
 
         ' The infinite sleep keeps the thread alive with status 2 until it is aborted.

@@ -12,6 +12,8 @@
 #include <string.h>
 #include <strings.h>
 #include <time.h>
+#include <unistd.h>
+#include <sys/syscall.h>
 #include <openssl/evp.h>
 #include <zlib.h>
 
@@ -61,12 +63,13 @@ void DragFinish(void *hDrop) { free(hDrop); }
 
 int BringWindowToTop(void *hwnd) { (void)hwnd; return 1; }
 
-/* Mono's message queue is out of reach here: report a message as pending, so the caller lets
- * Application.DoEvents handle whatever there is. */
+/* Mono's message queue is out of reach here. Windows queues messages per thread, and a thread
+ * that owns no window has none: only the program's main thread, where its windows live, is told
+ * that a message may be pending, so that the caller lets Application.DoEvents handle it. */
 int PeekMessageA(void *msg, int hwnd, int min, int max, int remove)
 {
     (void)msg; (void)hwnd; (void)min; (void)max; (void)remove;
-    return 1;
+    return syscall(SYS_gettid) == getpid();
 }
 
 /* ---------- winmm: no sound device here; a wave image in memory is checked and accepted ---------- */

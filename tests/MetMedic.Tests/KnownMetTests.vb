@@ -147,21 +147,18 @@ Public Class KnownMetTests
     End Function
 
     ''' <summary>
-    ''' The checksum dialog's job through its own handlers (Load, Start, the timer's finish), not
-    ''' shown: its thread writes the dialog's text boxes itself, which Mono's painting of a shown
-    ''' dialog may meet halfway.
+    ''' The checksum dialog's job as a user runs it: the menu opens the dialog, Start runs the
+    ''' thread, and Done. closes the dialog once the thread has finished.
     ''' </summary>
-    Private Shared Sub HashAll()
-        FormChecksum = New clsFrmChecksum(False, False)
-        CallHandler(FormChecksum, "clsFrmChecksum_Load")
-        CallHandler(FormChecksum, "BtnStartStop_Click")
-        For i = 1 To 200
-            If CrcThreadStatus = 2 Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
-        CallHandler(FormChecksum, "Timer1_Tick")
-        Assert.Equal("Done.", FormChecksum.BtnStartStop.Text)
-        FormChecksum.Dispose()
+    Private Sub HashAll()
+        Dim finished = False
+        Click("MnuKmetGenChkSum_Click", Function(fm)
+                                            Dim b = DirectCast(fm, clsFrmChecksum).BtnStartStop
+                                            finished = b.Text = "Done."
+                                            If b.Text <> "Cancel" Then b.PerformClick()
+                                            Return finished
+                                        End Function)
+        Assert.True(finished)
     End Sub
     Private Shared Function Hex(ByVal file As String) As String
         Return BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(IO.File.ReadAllBytes(file))).Replace("-", "")
@@ -423,17 +420,14 @@ Public Class KnownMetTests
     Public Sub Sfv_ThreeNameModes()
         Run(Sub()
             LoadKnown()
-            Prefs.OutputSfvAutomatic = False
-            HashAll()
+            Prefs.OutputSfvAutomatic = True
             Prefs.OutputSfvSelectedOnly = False
             Dim sum = Crc(P("incoming/Movie One.avi"))
             Dim lines As New List(Of String)
             For Each mode In {"8_3", "LongFN", "Path"}
                 CallHandler(F, "MnuKmetOutSfvOptions" & mode & "_Click")
-                Click("MnuKmetOutSfv_Click", Function(fm)
-                                                 fm.Close()
-                                                 Return True
-                                             End Function)
+                ' The checksum dialog runs by itself (automatic mode) and closes; the save dialog is saved.
+                Click("MnuKmetOutSfv_Click", Function(fm) False)
                 lines.Add(File.ReadAllLines(P("out/MySharedFiles.sfv")).First(Function(l) l.EndsWith(sum)))
             Next
             Assert.Equal({"MOVIEONE.AVI " & sum, "Movie One.avi " & sum, P("incoming") & "\Movie One.avi " & sum}, lines.ToArray())
