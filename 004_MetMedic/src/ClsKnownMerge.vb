@@ -354,8 +354,8 @@ Public Class ClsKnownMerge
                 ' Matching is by file name only; when the same name is in several shared folders,
                 ' the first listed folder gives the path.
                 If KnownMetRecord.FileName = System.IO.Path.GetFileName(ShareList(Share)) Then
-                    ' The stored path always ends in a backslash.
-                    KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & "\"
+                    ' The stored path always ends in a separator (a backslash on Windows).
+                    KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & System.IO.Path.DirectorySeparatorChar
                     KnownMetRecord.FileExists = True
                     Exit For
                 End If
@@ -436,7 +436,7 @@ Public Class ClsKnownMerge
             'now we have the KnownMet record.. see if they have the file
             For Share = 0 To ShareList.GetUpperBound(0)
                 If KnownMetRecord.FileName = System.IO.Path.GetFileName(ShareList(Share)) Then
-                    KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & "\"
+                    KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & System.IO.Path.DirectorySeparatorChar
                     KnownMetRecord.FileExists = True
                     Exit For
                 End If

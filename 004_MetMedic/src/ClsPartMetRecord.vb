@@ -724,7 +724,7 @@ Public Class ClsPartMetRecord
         If GapEdit_VerifyGap(NewGap) Then clsGaps.Add(NewGap)
     End Sub
     Public Function GapEdit_Replace(ByVal GapId As Integer, ByVal NewGap As clsGap) As Boolean
-        If GapEdit_VerifyGap(NewGap) = True Then
+        If GapEdit_VerifyGap(NewGap, GapId) = True Then
             ' GapId is a 1-based collection index. An out-of-range id returns False before
             ' anything is removed.
             If GapId < 1 Or GapId > clsGaps.Count Then Return False
@@ -743,7 +743,7 @@ Public Class ClsPartMetRecord
         clsGaps.Remove(GapId)
         Return True
     End Function
-    Private Function GapEdit_VerifyGap(ByVal NewGap As clsGap) As Boolean
+    Private Function GapEdit_VerifyGap(ByVal NewGap As clsGap, Optional ByVal ReplacedId As Integer = 0) As Boolean
         Dim tmpFileSize As Long = FileSize
         Dim i As Integer
         Dim yGap As clsGap
@@ -755,11 +755,11 @@ Public Class ClsPartMetRecord
         End If
 
         ' Bounds are inclusive, and only the new gap's start and finish are tested against each
-        ' existing gap.
+        ' existing gap but the one it replaces.
         For i = 1 To clsGaps.Count
             yGap = clsGaps.Item(i)
             'of gap 2 within gap 1   of gap2 start within gap 1
-            If (NewGap.Start >= yGap.Start And NewGap.Start <= yGap.Finish) Or (NewGap.Finish >= yGap.Start And NewGap.Finish <= yGap.Finish) Then
+            If i <> ReplacedId And ((NewGap.Start >= yGap.Start And NewGap.Start <= yGap.Finish) Or (NewGap.Finish >= yGap.Start And NewGap.Finish <= yGap.Finish)) Then
                 Form1.DefInstance.LogEntry("clsPartMetRecord.GapEdit_VerifyGap: Cannot add this new gap as it collides with an existing one.. Check the existing gaps carefully.", True, True, "Alert..")
                 Return False
             End If

@@ -494,6 +494,7 @@ Partial Friend Class Form1
                 FileClose(FileHandle)
                 Result = MsgBox("Wrong Version", MsgBoxStyle.Exclamation, "Damn")
                 LogEntry("Friends: Bad file version, load aborted.", True, False, "Alert..")
+                IsProcessing = False
                 Exit Sub
             End If
 

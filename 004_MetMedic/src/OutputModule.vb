@@ -456,7 +456,7 @@ Module OutputModule
 	Public Function GenServerEd2kLink(ByVal SelServer As MainModule.ServerM) As String
 
 		'Creates ed2k formated link of given server atributes
-		GenServerEd2kLink = "ed2k://|" & SwitchIp(SelServer.IP) & "|" & CShortInt(SelServer.Port).ToString() & "|/"
+		GenServerEd2kLink = "ed2k://|server|" & SwitchIp(SelServer.IP) & "|" & CShortInt(SelServer.Port).ToString() & "|/"
 
 	End Function
 

@@ -35,7 +35,9 @@ Public Class clsFrmKnownMetEditor
 
         'This group deals with partfile history information
         For StartAt = 1 To KmetRecord.PartHistory.Count
-            LbPh.Items.Add(KmetRecord.PartHistory.Item(StartAt).ToString)
+            With CType(KmetRecord.PartHistory.Item(StartAt), clsKnownMetRecord.strPartHistory)
+                LbPh.Items.Add(.Start & "-" & .Finish & " (" & .Count & ")")
+            End With
         Next StartAt
 
     End Sub

@@ -424,7 +424,7 @@ Public Class ClsKnownMet
                         If Not SharedDirFileList(C) = Nothing AndAlso Not SharedDirFileList(C).Length = 0 _
                             AndAlso TmpItem.FileName = IO.Path.GetFileName(SharedDirFileList(C)) Then
                             If MainModule.IniVerbose Then Form1.DefInstance.LogEntry("clsKnownMet.LoadFile: Getting dir of: " & SharedDirFileList(C), , , "Alert..")
-                            TmpItem.Path = IO.Path.GetDirectoryName(SharedDirFileList(C)) & "\"
+                            TmpItem.Path = IO.Path.GetDirectoryName(SharedDirFileList(C)) & IO.Path.DirectorySeparatorChar
                             TmpItem.FileExists = True
                             If MainModule.IniVerbose Then Form1.DefInstance.LogEntry("clsKnownMet.LoadFile: Got dir: " & TmpItem.Path, , , "Alert..")
                             Exit For
@@ -521,7 +521,7 @@ Public Class ClsKnownMet
 
                 For C As Integer = 0 To SharedDirFileList.GetUpperBound(0)
                     If TmpItem.FileName = IO.Path.GetFileName(SharedDirFileList(C)) Then
-                        TmpItem.Path = IO.Path.GetDirectoryName(SharedDirFileList(C)) & "\"
+                        TmpItem.Path = IO.Path.GetDirectoryName(SharedDirFileList(C)) & IO.Path.DirectorySeparatorChar
                         TmpItem.FileExists = True
                         Exit For
                     End If

@@ -268,6 +268,17 @@ Public Class ClientsFriendsServerTests
     End Sub
 
     <Fact>
+    Public Sub Friends_RefusedFile_ThenAGoodOneLoads()
+        WithFrame("friends", "clients.met", ClientFiles,
+            Sub(Main, Temp)
+                Assert.Contains("Damn", LoadSeen)
+                Main.CmbMainPath.Text = Temp.Item("emfriends.met")
+                CallHandler(Main, "BtnFriendsProcessFile_Click")
+                Assert.Equal({"Alice", "Bob", "Carol"}, Column(Main.LvFriends, 0))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Friends_SaveAs_LoadsBackTheSame()
         WithFrame("friends", "emfriends.met", FriendFiles,
             Sub(Main, Temp)
@@ -414,7 +425,7 @@ Public Class ClientsFriendsServerTests
                 Main.CMenuServerClipboardCopyDescription.PerformClick()
                 Assert.Equal("about Second", Clipboard.GetText())
                 Main.CMenuServerClipboardCopyLink.PerformClick()
-                Assert.Equal("ed2k://|192.168.005.006|4661|/", Clipboard.GetText())
+                Assert.Equal("ed2k://|server|192.168.005.006|4661|/", Clipboard.GetText())
             End Sub)
     End Sub
 

@@ -296,15 +296,15 @@ Public Class DownloadsTests
                            Tools.CmbFileListGapEditor.SelectedIndex = Src
                            WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapAdd_Click"), Replies("=0x10", "=200"))
                            Tools.LvGaps.Items(1).Selected = True
-                           WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapEdit_Click"), Replies("=300", "=400"))
-                           Assert.Equal({"50000-99999", "300-400"}, Rec.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
+                           WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapEdit_Click"), Replies("=100", "=400"))
+                           Assert.Equal({"50000-99999", "100-400"}, Rec.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
                            Tools.LvGaps.Items(0).Selected = True
                            CallHandler(Tools, "MnuGapRemove_Click")
                            WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapAddPart_Click"), Replies("=0"))
                            CallHandler(Tools, "BtnGapsSave_Click")
                            Dim Saved As New ClsPartMetRecord
                            Saved.LoadfromFile(Rec.Path)
-                           Assert.Equal({"300-400", "0-100000"}, Saved.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
+                           Assert.Equal({"100-400", "0-100000"}, Saved.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
 
                            ' The merger copies 0-49999 from the other download into the one whose gap it is.
                            PartMetDatabase(Src).Gaps.Clear() : PartMetDatabase(Src).Gaps.Add(New clsGap(50000, 99999))

@@ -241,9 +241,9 @@ Public Class KnownMetTests
             LoadKnown()
             Assert.Equal(6, Lv.Items.Count)
             Assert.Equal(15, Row("notes.txt").SubItems.Count)
-            Assert.Equal(P("incoming") & "\", Row("Movie One.avi").SubItems(1).Text)
-            Assert.Equal(P("cat1") & "\", Row("song.mp3").SubItems(1).Text)
-            Assert.Equal(P("shared") & "\", Row("notes.txt").SubItems(1).Text)
+            Assert.Equal(P("incoming/"), Row("Movie One.avi").SubItems(1).Text)
+            Assert.Equal(P("cat1/"), Row("song.mp3").SubItems(1).Text)
+            Assert.Equal(P("shared/"), Row("notes.txt").SubItems(1).Text)
             Assert.Equal(P("temp") & "\001.part", Row("partial.zip").SubItems(1).Text)
             Assert.Equal("", Row("missing.iso").SubItems(1).Text)
             Assert.Equal("0CC175B9C0F1B6A831C399E269772661", Row("Movie One.avi").SubItems(3).Text)
@@ -273,13 +273,16 @@ Public Class KnownMetTests
         Run(Sub()
             LoadKnown()
             Dim shown As Integer()
+            Dim history As String()
             SelectOnly("notes.txt")
             Click("MenuKmetEditEntry_Click", Function(fm)
                                                   shown = {Member(fm, "LvTags").Items.Count, Member(fm, "LbPh").Items.Count, Member(fm, "LbUnknown").Items.Count}
+                                                  history = CType(Member(fm, "LbPh"), ListBox).Items.Cast(Of String).ToArray()
                                                   Member(fm, "BtnCancel").PerformClick()
                                                   Return True
                                               End Function)
             Assert.Equal({2, 2, 0}, shown)
+            Assert.Equal({"0-11 (3)", "5-9 (7)"}, history)
             SelectOnly("missing.iso")
             Click("MenuKmetEditEntry_Click", Function(fm)
                                                   Member(fm, "TxtFileName").Text = "found.iso"
@@ -407,7 +410,7 @@ Public Class KnownMetTests
             Dim link = "ed2k://|file|Movie.One.avi|3000|0CC175B9C0F1B6A831C399E269772661|/"
             Dim csv = File.ReadAllText(P("out/ed2klist.txt")).Split(vbLf)
             Assert.Equal("Path;File Name;File Size (bytes);Crc32;Md5;Ed2k Hash;Ed2k Link", csv(0))
-            Assert.Equal(P("incoming") & "\;Movie One.avi;3000;;;0CC175B9C0F1B6A831C399E269772661;" & link, csv(1))
+            Assert.Equal(P("incoming") & "/;Movie One.avi;3000;;;0CC175B9C0F1B6A831C399E269772661;" & link, csv(1))
             Dim table = File.ReadAllText(P("out/ed2klistHtmlTable.html"))
             Assert.Contains("<td>20</td>" & Environment.NewLine & "    <td>5</td>" & Environment.NewLine & "    <td>10,000</td>", table)
             Assert.Contains("<a href=""ed2k://|file|Movie%20One.avi|3000|0CC175B9C0F1B6A831C399E269772661|/"">Movie One.avi</a><br>", File.ReadAllText(P("out/ed2klist.html")))
@@ -430,7 +433,7 @@ Public Class KnownMetTests
                 Click("MnuKmetOutSfv_Click", Function(fm) False)
                 lines.Add(File.ReadAllLines(P("out/MySharedFiles.sfv")).First(Function(l) l.EndsWith(sum)))
             Next
-            Assert.Equal({"MOVIEONE.AVI " & sum, "Movie One.avi " & sum, P("incoming") & "\Movie One.avi " & sum}, lines.ToArray())
+            Assert.Equal({"MOVIEONE.AVI " & sum, "Movie One.avi " & sum, P("incoming/Movie One.avi ") & sum}, lines.ToArray())
             End Sub)
     End Sub
 
