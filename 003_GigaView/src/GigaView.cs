@@ -116,7 +116,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
     try
     {
         // If listing is refused or the folder has vanished, files stays null. Only this folder's
-        // logs are skipped; its subfolders are still walked below.
+        // logs are skipped; its subfolders are still walked below where they can be listed.
         files = root.GetFiles("*.dat");
     }
     // This is thrown if even one of the files requires permissions greater
@@ -167,7 +167,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 // Each log reopens the TSV for appending, so its rows land after the header and
                 // after the rows of earlier logs.
                 System.IO.StreamWriter SwOF = FileOut.AppendText();
-                System.Text.UTF8Encoding utx = new System.Text.UTF8Encoding();
+                Encoding utx = Encoding.GetEncoding("iso-8859-1");
 
                 // Part of the file name is Sender id, then receiver id
                 int LastBackSlash = CONFile.FullName.LastIndexOf(Path.DirectorySeparatorChar);
@@ -549,16 +549,27 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
         }
 
         // Now find all the subdirectories under this directory.
-        subDirs = root.GetDirectories();
+        try
+        {
+            subDirs = root.GetDirectories();
+        }
+        catch (UnauthorizedAccessException)
+        {
+            subDirs = new System.IO.DirectoryInfo[0];
+        }
+        catch (System.IO.DirectoryNotFoundException)
+        {
+            subDirs = new System.IO.DirectoryInfo[0];
+        }
         // Subfolders are walked after this folder's logs are written, depth first.
         foreach (System.IO.DirectoryInfo dirInfo in subDirs)
         {
             // Resursive call for each subdirectory.
             WalkDirectoryTree(dirInfo);
-            FileInfo[] diFiles = dirInfo.GetFiles();
             //delete the dir if its empty
             try
             {
+                FileInfo[] diFiles = dirInfo.GetFiles();
                 // Delete() without the recursive flag throws on a folder that still has
                 // subfolders. That is swallowed, so only folders with neither files nor subfolders
                 // are removed.
@@ -633,7 +644,7 @@ private String ProcessMessage(FileStream Source)
         junk = Source.ReadByte();            //Unicode is 1 byte per char on alternate bytes
     }
 
-    System.Text.UTF8Encoding utx = new System.Text.UTF8Encoding();
+    Encoding utx = Encoding.GetEncoding("iso-8859-1");
     scmessage = utx.GetString(cmessage);
     if (debug) return scmessage;
 

@@ -126,6 +126,31 @@ namespace GigaView.Tests
         }
 
         [Fact]
+        public void Process_KeepsAccentedNamesAndText()
+        {
+            File.WriteAllBytes(Path.Combine(root, "chathistory_7_8.dat"), ChatFile('1', NamedRecord("Zoë", "José", "Grüße")));
+            Process();
+            var row = Rows(root)[0];
+            Assert.Equal(new[] { "Zoë", "José", "Grüße" }, new[] { row[4], row[6], row[7] });
+        }
+
+        [Fact]
+        public void Process_GoesOnPastAFolderThatVanishesMidRun()
+        {
+            // The folder is removed while the run waits on its first box, after the walk listed it.
+            string gone = Path.Combine(root, "gone"), kept = Path.Combine(root, "kept");
+            Directory.CreateDirectory(gone);
+            Directory.CreateDirectory(kept);
+            File.WriteAllBytes(Path.Combine(kept, "chathistory_7_8.dat"), ChatFile('1', NamedRecord("bob", "carol", "Hi")));
+            closer.Tick += (s, e) => { if (dialogs.Count > 0 && Directory.Exists(gone)) Directory.Delete(gone); };
+
+            Process();
+
+            Assert.Equal("Hi", Rows(kept)[0][7]);
+            Assert.Equal("Processed 1 chat messages in 1 chat log files.", Control<Label>("lblStatus").Text);
+        }
+
+        [Fact]
         public void LongMonthRadio_ChangesDateColumn()
         {
             File.WriteAllBytes(Path.Combine(root, "chathistory_7_8.dat"), ChatFile('1', NamedRecord("bob", "carol", "Hi")));
