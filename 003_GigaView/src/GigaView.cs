@@ -167,7 +167,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 // Each log reopens the TSV for appending, so its rows land after the header and
                 // after the rows of earlier logs.
                 System.IO.StreamWriter SwOF = FileOut.AppendText();
-                Encoding utx = Encoding.GetEncoding("iso-8859-1");
+                Encoding latin1 = Encoding.GetEncoding("iso-8859-1");
 
                 // Part of the file name is Sender id, then receiver id
                 int LastBackSlash = CONFile.FullName.LastIndexOf(Path.DirectorySeparatorChar);
@@ -296,7 +296,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                             buffer.Read(cfirstname, r, 1);
                             b = buffer.ReadByte();           //Unicode is 1 byte per char on alternate bytes
                         }
-                        strSenderID = utx.GetString(cfirstname);
+                        strSenderID = latin1.GetString(cfirstname);
 
                         // Three bytes lie between the name and the receiver id.
                         buffer.Seek(3, SeekOrigin.Current);    // Skip to the receiver ID
@@ -340,7 +340,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                         }
                         if (debug) break;
 
-                        strReceiverID = utx.GetString(nhed2);
+                        strReceiverID = latin1.GetString(nhed2);
                     }  
 
                     SwitchData = null;       // Debug info
@@ -644,8 +644,8 @@ private String ProcessMessage(FileStream Source)
         junk = Source.ReadByte();            //Unicode is 1 byte per char on alternate bytes
     }
 
-    Encoding utx = Encoding.GetEncoding("iso-8859-1");
-    scmessage = utx.GetString(cmessage);
+    Encoding latin1 = Encoding.GetEncoding("iso-8859-1");
+    scmessage = latin1.GetString(cmessage);
     if (debug) return scmessage;
 
     return scmessage;
