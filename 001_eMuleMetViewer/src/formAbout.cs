@@ -55,11 +55,11 @@ namespace eMuleMetViewer {
 				FileInfo oFile = new FileInfo( Assembly.GetExecutingAssembly().Location );
 				FileVersionInfo oFileVersion = FileVersionInfo.GetVersionInfo( oFile.FullName );
 				Process p = new Process();
-				String sBody = String.Format( "{0} {1}", oFileVersion.ProductName, oFileVersion.ProductVersion );
+				String sSubject = String.Format( "{0} {1}", oFileVersion.ProductName, oFileVersion.ProductVersion );
 				// UrlEncode turns spaces into '+', which a mailto subject would show literally;
 				// e.g. "App 1.2" becomes "App+1.2", then "App%201.2".
-				sBody = System.Web.HttpUtility.UrlEncode( sBody ).Replace( "+", "%20" );
-				p.StartInfo.FileName = "mailto:info@viewer.example?subject=" + sBody;
+				sSubject = System.Web.HttpUtility.UrlEncode( sSubject ).Replace( "+", "%20" );
+				p.StartInfo.FileName = "mailto:info@viewer.example?subject=" + sSubject;
 				p.StartInfo.UseShellExecute = true;
 				p.Start();
 			} catch {
