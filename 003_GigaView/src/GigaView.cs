@@ -160,7 +160,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 if (debug) break;
                 if (CONFile.Name == "chathistory_public.dat") continue; //skip public channel
 
-                System.IO.FileInfo robfile = new System.IO.FileInfo((System.String)CONFile.FullName.ToString());
+                System.IO.FileInfo robfile = new System.IO.FileInfo(CONFile.FullName);
                 // FileShare.None keeps other processes from opening the log while it is read.
                 System.IO.FileStream buffer = robfile.Open(System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.None);
                 System.IO.FileInfo FileOut = new System.IO.FileInfo(CONFile.DirectoryName + "\\" + outfile);
@@ -172,16 +172,16 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 // Part of the file name is Sender id, then receiver id
                 int LastBackSlash = CONFile.FullName.LastIndexOf(Path.DirectorySeparatorChar);
                 int SenderIDFirstUnderScore = CONFile.FullName.IndexOf("_", 0);
-                int ReceiverID = CONFile.FullName.IndexOf("_", SenderIDFirstUnderScore + 1);
-                int SenderID = CONFile.FullName.IndexOf(".", ReceiverID + 1);
+                int ReceiverIDUnderScore = CONFile.FullName.IndexOf("_", SenderIDFirstUnderScore + 1);
+                int ReceiverIDDot = CONFile.FullName.IndexOf(".", ReceiverIDUnderScore + 1);
                 // The bare file name is written as the last column of every row.
                 String FileName = CONFile.FullName.Substring(LastBackSlash + 1, CONFile.FullName.Length - LastBackSlash - 1);
                 
                 //Process
                 int intSenderID = 0;
                 int intReceiverID = 0;
-                String strSenderID = null;
-                String strReceiverID = null;
+                String strSenderName = null;
+                String strReceiverName = null;
 
                 Byte[] cFileHeader = new Byte[6];
                 buffer.Read(cFileHeader, 0, 6);
@@ -272,7 +272,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                     Array.Reverse(nbyteF);              // Get Currnet Sender ID
                     intSenderID = BitConverter.ToInt32(nbyteF, 0);
 
-                    strSenderID = "unknown"; //default value if broken
+                    strSenderName = "unknown"; //default value if broken
 
                    
                     buffer.Seek(2, SeekOrigin.Current);
@@ -296,7 +296,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                             buffer.Read(cfirstname, r, 1);
                             b = buffer.ReadByte();           //Unicode is 1 byte per char on alternate bytes
                         }
-                        strSenderID = latin1.GetString(cfirstname);
+                        strSenderName = latin1.GetString(cfirstname);
 
                         // Three bytes lie between the name and the receiver id.
                         buffer.Seek(3, SeekOrigin.Current);    // Skip to the receiver ID
@@ -313,7 +313,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                     Array.Reverse(nbyteT);              // Get Receiver ID
                     intReceiverID = BitConverter.ToInt32(nbyteT, 0);
 
-                    strReceiverID = "unknown"; //default value if broken
+                    strReceiverName = "unknown"; //default value if broken
 
                     buffer.Seek(1, SeekOrigin.Current);
 
@@ -340,7 +340,7 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                         }
                         if (debug) break;
 
-                        strReceiverID = latin1.GetString(nhed2);
+                        strReceiverName = latin1.GetString(nhed2);
                     }  
 
                     SwitchData = null;       // Debug info
@@ -513,12 +513,12 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                     // Column order matches the header. A null Message concatenates as an empty
                     // string, so undecoded records still produce a row with an empty message
                     // column.
-                    SwOF.Write(ChatCount + "\t" + dt.ToString(format) + "\t" + intSenderID + "\t" + strSenderID + "\t" + intReceiverID + "\t" + strReceiverID + "\t" + Message + "\t" + FileName + "\r\n");
+                    SwOF.Write(ChatCount + "\t" + dt.ToString(format) + "\t" + intSenderID + "\t" + strSenderName + "\t" + intReceiverID + "\t" + strReceiverName + "\t" + Message + "\t" + FileName + "\r\n");
 
                     if (Message2 != null)
                     {
                         // The second message reuses the same record number, date and parties.
-                        SwOF.Write(ChatCount + "\t" + dt.ToString(format) + "\t" + intSenderID + "\t" + strSenderID + "\t" + intReceiverID + "\t" + strReceiverID + "\t" + Message2 + "\t" + FileName + "\r\n");
+                        SwOF.Write(ChatCount + "\t" + dt.ToString(format) + "\t" + intSenderID + "\t" + strSenderName + "\t" + intReceiverID + "\t" + strReceiverName + "\t" + Message2 + "\t" + FileName + "\r\n");
                     }
 
                    
@@ -644,8 +644,7 @@ private String ProcessMessage(FileStream Source)
         junk = Source.ReadByte();            //Unicode is 1 byte per char on alternate bytes
     }
 
-    Encoding latin1 = Encoding.GetEncoding("iso-8859-1");
-    scmessage = latin1.GetString(cmessage);
+    scmessage = Encoding.GetEncoding("iso-8859-1").GetString(cmessage);
     if (debug) return scmessage;
 
     return scmessage;
