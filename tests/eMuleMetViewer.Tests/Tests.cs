@@ -165,8 +165,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job1_Start_disables_export_and_captions_follow_time_setting() { Ui(Job1_Start_disables_export_and_captions_follow_time_setting_); }
-        void Job1_Start_disables_export_and_captions_follow_time_setting_()
+        public void Start_disables_export_and_captions_follow_time_setting() { Ui(Start_disables_export_and_captions_follow_time_setting_); }
+        void Start_disables_export_and_captions_follow_time_setting_()
         {
             Directory.CreateDirectory(Path.Combine(Dir, "eMuleMetViewer"));
             File.WriteAllLines(Path.Combine(Dir, "eMuleMetViewer", "Settings.txt"), new[] { "DateTimeAsLocalTime=False" });
@@ -179,8 +179,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job2_Open_fills_every_column_and_reports_short_and_wrong_files() { Ui(Job2_Open_fills_every_column_and_reports_short_and_wrong_files_); }
-        void Job2_Open_fills_every_column_and_reports_short_and_wrong_files_()
+        public void Open_fills_every_column_and_reports_short_and_wrong_files() { Ui(Open_fills_every_column_and_reports_short_and_wrong_files_); }
+        void Open_fills_every_column_and_reports_short_and_wrong_files_()
         {
             var f = Start();
             var dlg = (FileDialog)Field(f, "dlgOpen");
@@ -217,8 +217,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job3_File_named_on_command_line_is_loaded_at_start() { Ui(Job3_File_named_on_command_line_is_loaded_at_start_); }
-        void Job3_File_named_on_command_line_is_loaded_at_start_()
+        public void File_named_on_command_line_is_loaded_at_start() { Ui(File_named_on_command_line_is_loaded_at_start_); }
+        void File_named_on_command_line_is_loaded_at_start_()
         {
             Full("cmd.met");
             var cwd = Environment.CurrentDirectory;
@@ -245,8 +245,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job4_Dropping_one_file_loads_it_and_two_files_warn() { Ui(Job4_Dropping_one_file_loads_it_and_two_files_warn_); }
-        void Job4_Dropping_one_file_loads_it_and_two_files_warn_()
+        public void Dropping_one_file_loads_it_and_two_files_warn() { Ui(Dropping_one_file_loads_it_and_two_files_warn_); }
+        void Dropping_one_file_loads_it_and_two_files_warn_()
         {
             var f = Start();
             var file = Full("drop.met");
@@ -262,8 +262,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job5_Export_all_and_selected_write_csv_with_chosen_options() { Ui(Job5_Export_all_and_selected_write_csv_with_chosen_options_); }
-        void Job5_Export_all_and_selected_write_csv_with_chosen_options_()
+        public void Export_all_and_selected_write_csv_with_chosen_options() { Ui(Export_all_and_selected_write_csv_with_chosen_options_); }
+        void Export_all_and_selected_write_csv_with_chosen_options_()
         {
             var f = Start();
             Call(f, "ProcessFile", Full("exp.met"));
@@ -299,8 +299,8 @@ namespace eMuleMetViewer.Tests
         }
 
         [Fact]
-        public void Job6_and_9_Settings_are_applied_and_kept_after_Exit_and_restart() { Ui(Job6_and_9_Settings_are_applied_and_kept_after_Exit_and_restart_); }
-        void Job6_and_9_Settings_are_applied_and_kept_after_Exit_and_restart_()
+        public void Settings_are_applied_and_kept_after_Exit_and_restart() { Ui(Settings_are_applied_and_kept_after_Exit_and_restart_); }
+        void Settings_are_applied_and_kept_after_Exit_and_restart_()
         {
             var f = Start();
             Call(f, "ProcessFile", Full("set.met"));
@@ -329,8 +329,8 @@ namespace eMuleMetViewer.Tests
         // Mono 6.8 (Debian) here finds stubs/xdg-open but never starts it: Process.Start with
         // UseShellExecute throws, the handlers show their error box, and the test host dies.
         [Fact(Skip = "Mono's shell-open does not start stubs/xdg-open on this machine")]
-        public void Job7_8_Help_links_and_About_reach_the_shell_open() { Ui(Job7_8_Help_links_and_About_reach_the_shell_open_); }
-        void Job7_8_Help_links_and_About_reach_the_shell_open_()
+        public void Help_links_and_About_reach_the_shell_open() { Ui(Help_links_and_About_reach_the_shell_open_); }
+        void Help_links_and_About_reach_the_shell_open_()
         {
             File.Delete(Log);
             var f = Start();
@@ -363,8 +363,7 @@ namespace eMuleMetViewer.Tests
             var path = Path.Combine(Dir, Guid.NewGuid().ToString("N") + ".met");
             File.WriteAllBytes(path, data);
             var p = new eMuleKnownMetParser { pub_DateTimeAsLocalTime = local };
-            var ss = new StatusStrip();
-            code = p.ProcessFile(path, ss, new ToolStripProgressBar(), new ToolStripStatusLabel());
+            code = p.ProcessFile(path, new StatusStrip(), new ToolStripProgressBar(), new ToolStripStatusLabel());
             return p;
         }
 
