@@ -400,7 +400,7 @@ Partial Friend Class Form1
         ' The loop counts how many steps of 9728000 fit below the mouse's position scaled into
         ' PicRange. With a width of 200, X of 100 and PicRange of 30,000,000 the bound is
         ' 15,000,000, the loop runs for 1 and 9728001, and the tooltip shows part 1.
-        For Counter = 1 To X / Picture1.Size.Width * PicRange Step 9728000
+        For Counter = 1 To X / Picture1.Size.Width * PicRange Step PartSize
             Count = Count + 1
         Next
         ' Count stays at -1 when the scaled bound is below 1, as at the left edge, so it is raised

@@ -314,7 +314,7 @@ Partial Friend Class Form1
                 LogEntry("Recover Part.met: You are trying to recover a small file (ie 1kB).. Just redownload it. This wont help. Redownload your brain too.", True, True, "Alert..")
             Else
                 ' Without a hashset only files up to 9728000 bytes are accepted.
-                If .HashSet.Count = 0 And .FileSize > 9728000 Then
+                If .HashSet.Count = 0 And .FileSize > PartSize Then
                     LogEntry("Recover Part.met: This .part.met file cannot be used since it doesnt contain a full Hashset" & vbNewLine & _
                     "Try download more of the file again.. stop / resume if need be. Try and get small parts from different places in the file. It shouldnt take much." & vbNewLine & _
                     "If all else fails, delete the transfer and start it again, as you may have recieved the part.met from a dodgy client.", True, True, "Alert..")

@@ -118,13 +118,13 @@ Module ProgressBar
     ''' </summary>
     Public Sub RenderPartBars(ByVal GROB As Graphics, ByVal HorizontalRange As Long)
         GROB.CompositingMode = Drawing2D.CompositingMode.SourceOver
-        If HorizontalRange < 9728000 Then Exit Sub
+        If HorizontalRange < PartSize Then Exit Sub
         Dim Counting As Integer
         Dim Area As RectangleF
         Area = GROB.VisibleClipBounds
         Dim MulFact As Single
         MulFact = Area.Width / HorizontalRange
-        For Counting = 1 To CInt(HorizontalRange) Step 9728000
+        For Counting = 1 To CInt(HorizontalRange) Step PartSize
             GROB.DrawLine(New Pen(Color.FromArgb(128, 255, 255, 255)), Counting * MulFact, 0, Counting * MulFact, Area.Height)
         Next
     End Sub

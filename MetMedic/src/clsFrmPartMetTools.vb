@@ -306,7 +306,7 @@ Public Class clsFrmPartMetTools
         size = NumberOperations.CIntLng(PartMetDatabase(indx).FileSize)
         ' 9728000 bytes is the part size these gaps are laid on. In the offsets below, parts are
         ' numbered from 0.
-        strTemp = InputBox("Enter Gap Number (1 - " & CInt(size / (9728000)).ToString & "):", "Add new Gap: Start", "0").ToLower.Trim
+        strTemp = InputBox("Enter Gap Number (1 - " & CInt(size / PartSize).ToString & "):", "Add new Gap: Start", "0").ToLower.Trim
         Try
             GapNum = NumberOperations.CLngInt(CLng(strTemp))
         Catch ex As Exception
@@ -314,8 +314,8 @@ Public Class clsFrmPartMetTools
         End Try
         ' Example: part 2 covers offsets 19456000 to 29183999. The last part is clamped to the
         ' file size.
-        Gap.Start = GapNum * 9728000
-        Gap.Finish = (GapNum + 1) * 9728000 - 1
+        Gap.Start = GapNum * PartSize
+        Gap.Finish = (GapNum + 1) * PartSize - 1
         If Gap.Finish > size Then Gap.Finish = NumberOperations.CLngInt(size)
 
         PartMetDatabase(indx).GapEdit_Add(Gap)
