@@ -579,11 +579,11 @@ Partial Friend Class Form1
         ' 8.3 item, 1 from the long-name item and 2 from the path item; any other value writes
         ' nothing.
         Select Case Prefs.OutputSfvMode
-            Case 0 'NOTE: A best guess for the main kmet is preferred, so filename detection and actual file existance should be recorded..
+            Case OutputSfvType.m8_3 'NOTE: A best guess for the main kmet is preferred, so filename detection and actual file existance should be recorded..
                 OutputSfv(True, True, Prefs.OutputSfvSelectedOnly)
-            Case 1
+            Case OutputSfvType.mLongFN
                 OutputSfv(False, True, Prefs.OutputSfvSelectedOnly)
-            Case 2
+            Case OutputSfvType.mPath
                 OutputSfv(False, False, Prefs.OutputSfvSelectedOnly)
         End Select
 
@@ -602,19 +602,19 @@ Partial Friend Class Form1
         CMenuKmetOutSfvOptions8_3.Checked = True
         CMenuKmetOutSfvOptionsLongFN.Checked = False
         CMenuKmetOutSfvOptionsPath.Checked = False
-        Prefs.OutputSfvMode = 0
+        Prefs.OutputSfvMode = OutputSfvType.m8_3
     End Sub
     Private Sub MnuKmetOutSfvOptionsLongFN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMenuKmetOutSfvOptionsLongFN.Click
         CMenuKmetOutSfvOptions8_3.Checked = False
         CMenuKmetOutSfvOptionsLongFN.Checked = True
         CMenuKmetOutSfvOptionsPath.Checked = False
-        Prefs.OutputSfvMode = 1
+        Prefs.OutputSfvMode = OutputSfvType.mLongFN
     End Sub
     Private Sub MnuKmetOutSfvOptionsPath_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMenuKmetOutSfvOptionsPath.Click
         CMenuKmetOutSfvOptions8_3.Checked = False
         CMenuKmetOutSfvOptionsLongFN.Checked = False
         CMenuKmetOutSfvOptionsPath.Checked = True
-        Prefs.OutputSfvMode = 2
+        Prefs.OutputSfvMode = OutputSfvType.mPath
     End Sub
 
 #End Region

@@ -102,11 +102,11 @@ Public Class FrmOptions
 
         ' Any stored value outside 0-2 is shown as "No Backup".
         Select Case Prefs.BackupMethod
-            Case 0
+            Case BackupMethods.NoBackup
                 RdoBackupOption0.Checked = True
-            Case 1
+            Case BackupMethods.SingleBackup
                 RdoBackupOption1.Checked = True
-            Case 2
+            Case BackupMethods.UniqueBackup
                 RdoBackupOption2.Checked = True
             Case Else
                 RdoBackupOption0.Checked = True
@@ -184,11 +184,11 @@ Public Class FrmOptions
         ' Load always checks one of these, so one branch normally runs. If none is checked,
         ' BackupMethod keeps its old value.
         If RdoBackupOption0.Checked Then
-            Prefs.BackupMethod = 0
+            Prefs.BackupMethod = BackupMethods.NoBackup
         ElseIf RdoBackupOption1.Checked Then
-            Prefs.BackupMethod = 1
+            Prefs.BackupMethod = BackupMethods.SingleBackup
         ElseIf RdoBackupOption2.Checked Then
-            Prefs.BackupMethod = 2
+            Prefs.BackupMethod = BackupMethods.UniqueBackup
         End If
 
         Prefs.BackupShowNag = ChkBackupNag.Checked

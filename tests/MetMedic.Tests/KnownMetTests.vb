@@ -339,7 +339,7 @@ Public Class KnownMetTests
             CallHandler(F, "MnuKmetSaveOptions_Popup")
             CallHandler(F, "MnuKmetExcludePartHistory_Click")
             CallHandler(F, "MnuKmetWriteFloatTags_Click")
-            Prefs.BackupMethod = 1
+            Prefs.BackupMethod = BackupMethods.SingleBackup
             Dim before = File.ReadAllBytes(P("out/known.met"))
             Click("MnuKmetSaveKMet_Click")
             Assert.Equal(before, File.ReadAllBytes(P("out/known.MetMedicBackup.met")))
