@@ -325,7 +325,7 @@ Public Class ClsKnownMerge
         ' records.
         FileGet(BinaryID, FileVersion)
         ' Any version other than 14 can still be read if the user answers Yes.
-        If FileVersion <> 14 Then
+        If FileVersion <> MetVersion.Known Then
             error_Renamed = MsgBox("ClsKnownMet.LoadFile: Known.met version (" & FileVersion & ") is unsupported. Email it to AlriRix and he'll have a look. Want to try and load it anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Damn")
             If error_Renamed = MsgBoxResult.No Then FileClose(New Integer() {BinaryID}) : Exit Sub
         End If
@@ -408,7 +408,7 @@ Public Class ClsKnownMerge
         BinaryID = FreeFile()
         FileOpen(BinaryID, Filename, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
         FileGet(BinaryID, FileVersion)
-        If FileVersion <> 14 Then
+        If FileVersion <> MetVersion.Known Then
             error_Renamed = MsgBox("Known.met version (" & FileVersion & ") is unsupported. Email it to AlriRix and he'll have a look. Want to try and load it anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Damn")
             If error_Renamed = MsgBoxResult.No Then FileClose(New Integer() {BinaryID}) : Exit Sub
         End If
@@ -466,7 +466,7 @@ Public Class ClsKnownMerge
         ListViewEnd = ListViewControl.Items.Count - 1
         FileOpen(BinaryID, Filename, OpenMode.Binary _
                     )
-        FilePut(BinaryID, CByte(14))
+        FilePut(BinaryID, CByte(MetVersion.Known))
         'For comp reasons : for file follows, can't use null ("null" type also defined as VT_NULL so can't use it either)
         FilePut(BinaryID, ListViewEnd + 1)
         Dim Percentage As Single
@@ -509,7 +509,7 @@ Public Class ClsKnownMerge
 
         BinaryID4Found = FreeFile()
         FileOpen(BinaryID4Found, FileName4FoundItems, OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite)
-        FilePut(BinaryID4Found, CByte(14))
+        FilePut(BinaryID4Found, CByte(MetVersion.Known))
         'For comp reasons : for file follows, can't use null ("null" type also defined as VT_NULL so can't use it either)
         'Fill in the amount followings, but leave the position the same
         'Need to reset number of entries, only writing "found items to this file"
@@ -539,7 +539,7 @@ Public Class ClsKnownMerge
         ' record goes to exactly one file.
         BinaryID4Missing = FreeFile()
         FileOpen(BinaryID4Missing, FileName4MissingItems, OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite)
-        FilePut(BinaryID4Missing, CByte(14))
+        FilePut(BinaryID4Missing, CByte(MetVersion.Known))
         'For comp reasons : for file follows, can't use null ("null" type also defined as VT_NULL so can't use it either)
         'Fill in the amount followings, but leave the position the same
         'Need to reset number of entries, only writing "missing items to this file"

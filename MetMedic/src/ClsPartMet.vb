@@ -145,7 +145,7 @@ Public Class ClsPartMet
                 Else : Result = MsgBoxResult.No
                 End If
                 Form1.DefInstance.LogEntry(tmpString, SuppressMsgs, False, "Alert..")
-            Case &HE0 'as intended.
+            Case MetVersion.Part 'as intended.
             Case Else
                 tmpString = "Part.met: Note: " & PartMetFileName & " version is unsupported. It may work or may not work. Want to process anyway?" & ControlChars.CrLf & "Press cancel to suppress these dialogs and take default action (No)."
                 If SuppressMsgs = False Then
@@ -260,7 +260,7 @@ Public Class ClsPartMet
         End If
         ' 224 is &HE0, the version byte GetFromFile accepts without a prompt. It must come before
         ' the record body, matching the read order.
-        FilePut(PartMetFileId, CType(224, Byte))
+        FilePut(PartMetFileId, CType(MetVersion.Part, Byte))
         PartMetList.Item(DatabaseId).WritetoFile(PartMetFileId)
         FileClose(PartMetFileId)
 
@@ -273,7 +273,7 @@ Public Class ClsPartMet
         Else
             FileOpen(PartMetFileId, PartMetFileName, OpenMode.Binary, OpenAccess.Default)
         End If
-        FilePut(PartMetFileId, CType(224, Byte))
+        FilePut(PartMetFileId, CType(MetVersion.Part, Byte))
         PartMetEntryToWrite.WriteToFile(PartMetFileId)
         FileClose(PartMetFileId)
     End Sub

@@ -456,7 +456,7 @@ Public Class ClsPartMetRecord
         If filVesion = 0 Then
             LoadingError = 2
             If IniVerbose = True Then Form1.DefInstance.LogEntry("clsPartMetRecord.LoadFromFile: Corrupt part.met file: " & PartMetFileName, True, False, "Alert..")
-        ElseIf filVesion <> 224 Then
+        ElseIf filVesion <> MetVersion.Part Then
             LoadingError = 3
             If IniVerbose = True Then Form1.DefInstance.LogEntry("clsPartMetRecord.LoadFromFile: Wrong or unknown part.met file version in: " & PartMetFileName, True, False, "Alert..")
         End If
@@ -638,7 +638,7 @@ Public Class ClsPartMetRecord
         End If
         ' The version byte written here is the value LoadfromFile expects; everything after it is
         ' written in the same order RipFromFile reads it.
-        FilePut(fileno1, CByte(224))
+        FilePut(fileno1, CByte(MetVersion.Part))
         WriteToFile(fileno1)
         FileClose(fileno1)
     End Sub

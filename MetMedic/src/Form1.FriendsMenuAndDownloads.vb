@@ -40,7 +40,7 @@ Partial Friend Class Form1
             FileGet(Fnum, Hitbyte) ' First byte is version.
             ' 0x0E is also the version byte MnuFriendsSave_Click writes, so saved files can be
             ' appended back.
-            If Hitbyte <> &HE& Then ' If it is not 0x0E hex, then..
+            If Hitbyte <> MetVersion.Friends Then ' If it is not 0x0E hex, then..
                 FileClose(Fnum) : Result = MsgBox("Wrong Version", MsgBoxStyle.Exclamation, "Damn") : Exit Sub
             End If
 
@@ -169,7 +169,7 @@ Partial Friend Class Form1
         Try
             FileOpen(Fnum, destination, OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.Default)
             ' The version byte and count come first, matching what MnuFriendsAppend_Click expects.
-            FilePut(Fnum, CByte(&HE))
+            FilePut(Fnum, CByte(MetVersion.Friends))
             FilePut(Fnum, FriendCount)
 
             ' Records are written in the ListView's current order, not the array order, and only

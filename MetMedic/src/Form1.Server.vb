@@ -66,7 +66,7 @@ Partial Friend Class Form1
         FileGet(FileId, VersionTag)
 
         ''Version Verification
-        If VersionTag <> 224 Then
+        If VersionTag <> MetVersion.Server Then
             Result = MsgBox("This Server.met version (" & VersionTag & ") is unsupported. Want to try and load it anyway?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "Bugger")
 
             If Result = MsgBoxResult.No Then
@@ -310,7 +310,7 @@ Partial Friend Class Form1
 		FileId = FreeFile()
 		FileOpen(FileId, FileName, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)  ' Open file.
 		' The same version byte that loading checks for.
-		FilePut(FileId, CType(224, Byte))
+		FilePut(FileId, CType(MetVersion.Server, Byte))
 		Total = LvServer.Items.Count - 1
 		' The count is written as a 4-byte Integer, matching how it is read back on load.
 		FilePut(FileId, Total + 1)
@@ -394,7 +394,7 @@ Partial Friend Class Form1
                 FileGet(FileId, Test2)
                 ' A wrong header byte skips only the friends file; the client list still loads
                 ' below.
-                If Test2 <> 14 Then
+                If Test2 <> MetVersion.Friends Then
                     FileClose(FileId)
                     Exit Try
                 End If

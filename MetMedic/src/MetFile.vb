@@ -214,7 +214,7 @@ True, CriticalMissing, "Missing Shared Dirs..")
     WrSection.DownloadedHi = ClientDatabase.List(Id).DownloadedHi
     WrSection.Reserved3 = ClientDatabase.List(Id).Reserved3
     FilePut(FileNo, WrSection)
-    If ClientDatabase.Version = 18 Then
+    If ClientDatabase.Version = MetVersion.Clients2 Then
       FilePut(FileNo, ClientDatabase.List(Id).KeyLength)
       ' A missing or wrong-length key is replaced by MAXPUBKEYSIZE zero characters, which keeps
       ' the record width fixed.
@@ -550,7 +550,7 @@ True, CriticalMissing, "Missing Shared Dirs..")
       If IniVerbose Then Form1.DefInstance.LogEntry("ReadClientMetFile: " & FileName & " Opened and version byte read.", True, False, "Alert..")
 
       'Make sure client version is supported
-      If TmpClientMet.Version <> 17 And TmpClientMet.Version <> 18 Then
+      If TmpClientMet.Version <> MetVersion.Clients And TmpClientMet.Version <> MetVersion.Clients2 Then
         Result = MsgBox("This Client.met version (" & CStr(TmpClientMet.Version) _
 & ") is unsupported. Metmedic can deal with extended structure well though, so give it a try anyway." _
  & vbCrLf & "Want to try and load it anyway?", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Bugger")
@@ -577,7 +577,7 @@ Top:
       ' Real and integer division agree exactly when the record area divides evenly by the count.
       ' A count of zero makes the integer division throw, and the general Catch then returns 3.
       If TmpSize / DatRecordCount = TmpSize \ DatRecordCount Then
-        If TmpClientMet.Version = 18 Then
+        If TmpClientMet.Version = MetVersion.Clients2 Then
           TmpExBytes = CInt(TmpSize / DatRecordCount - 119)  'Still have to - size of normal clientstruct.
         Else 'Version 17 
           TmpExBytes = CInt(TmpSize / DatRecordCount - 38)  'Still have to - size of normal clientstruct.

@@ -381,7 +381,7 @@ Public Class ClsKnownMet
                 FileGet(F, FileVer)
                 ' The first byte is the format version, and 14 is the only one read without
                 ' asking. An Integer record count follows.
-                If Not FileVer = 14 Then
+                If Not FileVer = MetVersion.Known Then
                     Answer = MsgBox("ClsKnownMet.LoadFile: Known.met version (" & _
                         FileVer & ") is unsupported. Email it to AlriRix " & _
                         "and he'll have a look. Want to try and load it anyway?", _
@@ -491,7 +491,7 @@ Public Class ClsKnownMet
             Dim F As Integer = FreeFile()
             FileOpen(F, Filename, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             FileGet(F, FileVer)
-            If Not FileVer = 14 Then
+            If Not FileVer = MetVersion.Known Then
                 Answer = MsgBox("Known.met version (" & FileVer & ") is unsupported. " & _
                     "Email it to AlriRix and he'll have a look. Want to try and load it anyway?", _
                     MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Damn")
@@ -545,7 +545,7 @@ Public Class ClsKnownMet
         Dim I As Integer
         Dim Count As Integer = ListViewControl.Items.Count - 1
         FileOpen(F, Filename, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
-        FilePut(F, CByte(14))
+        FilePut(F, CByte(MetVersion.Known))
         FilePut(F, Count + 1)
         ProgressBar.InitProgressBar()
         For I = 0 To Count
@@ -572,7 +572,7 @@ Public Class ClsKnownMet
         Dim Count As Integer = Form1.DefInstance.LvKnownFiles.Items.Count - 1
         F = FreeFile()
         FileOpen(F, FileName4FoundItems, OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite)
-        FilePut(F, CByte(14))
+        FilePut(F, CByte(MetVersion.Known))
         'store count
         FilePut(F, FoundCount)
 
@@ -601,7 +601,7 @@ Public Class ClsKnownMet
         Dim MissingFileCount As Integer
         F = FreeFile()
         FileOpen(F, FileName4MissingItems, OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite)
-        FilePut(F, CByte(14))
+        FilePut(F, CByte(MetVersion.Known))
         FilePut(F, MissingFileCount)
 
         ProgressBar.InitProgressBar()
