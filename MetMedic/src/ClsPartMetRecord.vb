@@ -101,10 +101,10 @@ Public Class ClsPartMetRecord
     'tags
     Public Property FileName() As String
         Get
-            Return CStr(clsNewTagList.item(1))
+            Return CStr(clsNewTagList.item(FileTag.FileName))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(1) = Value
+            clsNewTagList.item(FileTag.FileName) = Value
         End Set
     End Property
     Public Property FileSize() As Long
@@ -112,48 +112,48 @@ Public Class ClsPartMetRecord
             Return NumberOperations.CIntLng(clsNewTagList.item(FileTag.FileSize))
         End Get
         Set(ByVal Value As Long)
-            clsNewTagList.item(2) = NumberOperations.CLngInt(Value)
+            clsNewTagList.item(FileTag.FileSize) = NumberOperations.CLngInt(Value)
         End Set
     End Property
     ' Value might be greater than the size of an int
     Public Property FileType() As String
         Get
-            Return CStr(clsNewTagList.item(3))
+            Return CStr(clsNewTagList.item(FileTag.FileType))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(3) = Value
+            clsNewTagList.item(FileTag.FileType) = Value
         End Set
     End Property
     Public Property FileFormat() As String
         Get
-            Return CStr(clsNewTagList.item(4))
+            Return CStr(clsNewTagList.item(FileTag.FileFormat))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(4) = Value
+            clsNewTagList.item(FileTag.FileFormat) = Value
         End Set
     End Property
     Public Property LastSeenComplete() As Integer
         Get
-            Return CInt(clsNewTagList.item(5))
+            Return CInt(clsNewTagList.item(FileTag.LastSeenComplete))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(5) = Value
+            clsNewTagList.item(FileTag.LastSeenComplete) = Value
         End Set
     End Property
     Public Property Transferred() As Integer
         Get
-            Return CInt(clsNewTagList.item(8))
+            Return CInt(clsNewTagList.item(FileTag.Transferred))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(8) = Value
+            clsNewTagList.item(FileTag.Transferred) = Value
         End Set
     End Property
     Public Property PartFileName() As String
         Get
-            Return CStr(clsNewTagList.item(18))
+            Return CStr(clsNewTagList.item(FileTag.PartFileName))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(18) = Value
+            clsNewTagList.item(FileTag.PartFileName) = Value
         End Set
     End Property
     ''' <summary>
@@ -171,34 +171,34 @@ Public Class ClsPartMetRecord
 
     Public Property DLPriority() As Integer
         Get
-            Return CInt(clsNewTagList.item(24))
+            Return CInt(clsNewTagList.item(FileTag.Dl_Priority))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(24) = Value
+            clsNewTagList.item(FileTag.Dl_Priority) = Value
         End Set
     End Property
 	Public Property DLPriorityOld() As Integer
         Get
-            Return CInt(clsNewTagList.item(19))
+            Return CInt(clsNewTagList.item(FileTag.Priority_Old))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(19) = Value
+            clsNewTagList.item(FileTag.Priority_Old) = Value
         End Set
     End Property
 	Public Property UlPriorityOld() As Integer
         Get
-            Return CInt(clsNewTagList.item(23))
+            Return CInt(clsNewTagList.item(FileTag.Ul_Priority_Old))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(23) = Value
+            clsNewTagList.item(FileTag.Ul_Priority_Old) = Value
         End Set
     End Property
     Public Property UlPriority() As Integer
         Get
-            Return CInt(clsNewTagList.item(25))
+            Return CInt(clsNewTagList.item(FileTag.Ul_Priority))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(25) = Value
+            clsNewTagList.item(FileTag.Ul_Priority) = Value
         End Set
     End Property
 
@@ -212,26 +212,26 @@ Public Class ClsPartMetRecord
     End Property
     Public Property Status() As Integer
         Get
-            Return CInt(clsNewTagList.item(20))
+            Return CInt(clsNewTagList.item(FileTag.Status))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(20) = Value
+            clsNewTagList.item(FileTag.Status) = Value
         End Set
     End Property
     Public Property Sources() As Integer
         Get
-            Return CInt(clsNewTagList.item(21))
+            Return CInt(clsNewTagList.item(FileTag.Sources))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(21) = Value
+            clsNewTagList.item(FileTag.Sources) = Value
         End Set
     End Property
     Public Property Permissions() As Integer
         Get
-            Return CInt(clsNewTagList.item(22))
+            Return CInt(clsNewTagList.item(FileTag.Permissions))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(22) = Value
+            clsNewTagList.item(FileTag.Permissions) = Value
         End Set
     End Property
     ''' <summary>
@@ -240,55 +240,55 @@ Public Class ClsPartMetRecord
     ''' </summary>
     Public Property statTransferred() As Long
         Get
-            Return NumberOperations.MergeInt64(CInt(clsNewTagList.item(80)), CInt(clsNewTagList.item(84)))
+            Return NumberOperations.MergeInt64(CInt(clsNewTagList.item(FileTag.Stat_Transferred)), CInt(clsNewTagList.item(FileTag.Stat_TransferredHigh)))
         End Get
         Set(ByVal Value As Long)
-            clsNewTagList.item(80) = NumberOperations.GetLowInt64(Value)
-            clsNewTagList.item(84) = NumberOperations.GetHiInt64(Value)
+            clsNewTagList.item(FileTag.Stat_Transferred) = NumberOperations.GetLowInt64(Value)
+            clsNewTagList.item(FileTag.Stat_TransferredHigh) = NumberOperations.GetHiInt64(Value)
         End Set
     End Property
     ''NOT USED word swapping.. they report different values
     Public Property statTransferredLo() As Integer
         Get
-            Return CInt(clsNewTagList.item(80))
+            Return CInt(clsNewTagList.item(FileTag.Stat_Transferred))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(80) = Value
+            clsNewTagList.item(FileTag.Stat_Transferred) = Value
         End Set
     End Property
     ''NOT USED word swapping.. they report different values
     Public Property statTransferredHi() As Integer
         Get
-            Return CInt(clsNewTagList.item(84))
+            Return CInt(clsNewTagList.item(FileTag.Stat_TransferredHigh))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(84) = Value
+            clsNewTagList.item(FileTag.Stat_TransferredHigh) = Value
         End Set
     End Property
     ''NOT USED
     Public Property statRequested() As Integer
         Get
-            Return CInt(clsNewTagList.item(81))
+            Return CInt(clsNewTagList.item(FileTag.Stat_Requests))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(81) = Value
+            clsNewTagList.item(FileTag.Stat_Requests) = Value
         End Set
     End Property
     ''NOT USED
     Public Property statAccepted() As Integer
         Get
-            Return CInt(clsNewTagList.item(82))
+            Return CInt(clsNewTagList.item(FileTag.Stat_Accepted))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(82) = Value
+            clsNewTagList.item(FileTag.Stat_Accepted) = Value
         End Set
     End Property
     Public Property Catagory() As Integer
         Get
-            Return CInt(clsNewTagList.item(83))
+            Return CInt(clsNewTagList.item(FileTag.Category))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(83) = Value
+            clsNewTagList.item(FileTag.Category) = Value
         End Set
     End Property
     ' ''Kept to be consistent with the rest of the program.
@@ -335,67 +335,67 @@ Public Class ClsPartMetRecord
     'removing of these tags may have a negative impact on searcheability.
     Public Property KadLastPublishKey() As Integer
         Get
-            Return CInt(clsNewTagList.item(32))
+            Return CInt(clsNewTagList.item(FileTag.KadLastPublishKey))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(32) = Value
+            clsNewTagList.item(FileTag.KadLastPublishKey) = Value
         End Set
     End Property
     Property KadLastPublishSrc() As Integer
         Get
-            Return CInt(clsNewTagList.item(33))
+            Return CInt(clsNewTagList.item(FileTag.KadLastPublishSrc))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(33) = Value
+            clsNewTagList.item(FileTag.KadLastPublishSrc) = Value
         End Set
     End Property
 
     Public Property Media_Artist() As String
         Get
-            Return CStr(clsNewTagList.item(208))
+            Return CStr(clsNewTagList.item(FileTag.Media_Artist))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(208) = Value
+            clsNewTagList.item(FileTag.Media_Artist) = Value
         End Set
     End Property
     Public Property Media_Album() As String
         Get
-            Return CStr(clsNewTagList.item(209))
+            Return CStr(clsNewTagList.item(FileTag.Media_Album))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(209) = Value
+            clsNewTagList.item(FileTag.Media_Album) = Value
         End Set
     End Property
     Public Property Media_Title() As String
         Get
-            Return CStr(clsNewTagList.item(210))
+            Return CStr(clsNewTagList.item(FileTag.Media_Title))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(210) = Value
+            clsNewTagList.item(FileTag.Media_Title) = Value
         End Set
     End Property
     Public Property Media_Length() As Integer
         Get
-            Return CInt(clsNewTagList.item(211))
+            Return CInt(clsNewTagList.item(FileTag.Media_Length))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(211) = Value
+            clsNewTagList.item(FileTag.Media_Length) = Value
         End Set
     End Property
     Public Property Media_Bitrate() As Integer
         Get
-            Return CInt(clsNewTagList.item(212))
+            Return CInt(clsNewTagList.item(FileTag.Media_Bitrate))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList.item(212) = Value
+            clsNewTagList.item(FileTag.Media_Bitrate) = Value
         End Set
     End Property
     Public Property Media_Codec() As String
         Get
-            Return CStr(clsNewTagList.item(213))
+            Return CStr(clsNewTagList.item(FileTag.Media_Codec))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList.item(213) = Value
+            clsNewTagList.item(FileTag.Media_Codec) = Value
         End Set
     End Property
 

@@ -417,10 +417,10 @@ Public Class clsKnownMetRecord
     End Property
     Public Property FileName() As String
         Get
-            Return CStr(clsNewTagList(1))
+            Return CStr(clsNewTagList(FileTag.FileName))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(1) = Value
+            clsNewTagList(FileTag.FileName) = Value
         End Set
     End Property
     Public Property FileSize() As Long
@@ -428,79 +428,79 @@ Public Class clsKnownMetRecord
             Return NumberOperations.CIntLng(clsNewTagList(FileTag.FileSize))
         End Get
         Set(ByVal Value As Long)
-            clsNewTagList(2) = NumberOperations.CLngInt(Value)
+            clsNewTagList(FileTag.FileSize) = NumberOperations.CLngInt(Value)
         End Set
     End Property
     Public Property FileType() As String
         Get
-            Return CStr(clsNewTagList(3))
+            Return CStr(clsNewTagList(FileTag.FileType))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(3) = Value
+            clsNewTagList(FileTag.FileType) = Value
         End Set
     End Property
     Public Property FileFormat() As String
         Get
-            Return CStr(clsNewTagList(4))
+            Return CStr(clsNewTagList(FileTag.FileFormat))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(4) = Value
+            clsNewTagList(FileTag.FileFormat) = Value
         End Set
     End Property
     Public Property LastSeenComplete() As Integer
         Get
-            LastSeenComplete = clsNewTagList(5)
+            LastSeenComplete = clsNewTagList(FileTag.LastSeenComplete)
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(5) = Value
+            clsNewTagList(FileTag.LastSeenComplete) = Value
         End Set
     End Property
     Public Property Transferred() As Integer
         Get
-            Transferred = clsNewTagList(8)
+            Transferred = clsNewTagList(FileTag.Transferred)
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(8) = Value
+            clsNewTagList(FileTag.Transferred) = Value
         End Set
     End Property
     Public Property PartFileName() As String
         Get
-            PartFileName = CStr(clsNewTagList(18))
+            PartFileName = CStr(clsNewTagList(FileTag.PartFileName))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(18) = Value
+            clsNewTagList(FileTag.PartFileName) = Value
         End Set
     End Property
     Public Property DLPriority() As Integer
         Get
-            Return CInt(clsNewTagList(24))
+            Return CInt(clsNewTagList(FileTag.Dl_Priority))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(24) = Value
+            clsNewTagList(FileTag.Dl_Priority) = Value
         End Set
     End Property
     Public Property DLPriorityOld() As Integer 'Tag 19- Appears to be a duplicate, but nobody uses it, no need to wast space
         Get
-            Return CInt(clsNewTagList(19))
+            Return CInt(clsNewTagList(FileTag.Priority_Old))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(19) = Value
+            clsNewTagList(FileTag.Priority_Old) = Value
         End Set
     End Property
     Public Property UlPriorityOld() As Integer 'Tag 23 shared file priority- Obsolete.. Kept for compatibility
         Get
-            Return CInt(clsNewTagList(23))
+            Return CInt(clsNewTagList(FileTag.Ul_Priority_Old))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(23) = Value
+            clsNewTagList(FileTag.Ul_Priority_Old) = Value
         End Set
     End Property
     Public Property UlPriority() As Integer 'Tag 25- Shared File Priority
         Get
-            Return CInt(clsNewTagList(25))
+            Return CInt(clsNewTagList(FileTag.Ul_Priority))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(25) = Value
+            clsNewTagList(FileTag.Ul_Priority) = Value
         End Set
     End Property
     Public Property NewPriorityTags() As Boolean 'DL and UL priority available in separate tags
@@ -513,26 +513,26 @@ Public Class clsKnownMetRecord
     End Property
     Public Property Status() As Integer
         Get
-            Return CInt(clsNewTagList(20))
+            Return CInt(clsNewTagList(FileTag.Status))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(20) = Value
+            clsNewTagList(FileTag.Status) = Value
         End Set
     End Property
     Public Property Sources() As Integer
         Get
-            Return CInt(clsNewTagList(21))
+            Return CInt(clsNewTagList(FileTag.Sources))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(21) = Value
+            clsNewTagList(FileTag.Sources) = Value
         End Set
     End Property
     Public Property Permissions() As Integer
         Get
-            Return CInt(clsNewTagList(22))
+            Return CInt(clsNewTagList(FileTag.Permissions))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(22) = Value
+            clsNewTagList(FileTag.Permissions) = Value
         End Set
     End Property
     ''' <summary>
@@ -541,11 +541,11 @@ Public Class clsKnownMetRecord
     ''' </summary>
     Public Property statTransferred() As Long
         Get
-            Return NumberOperations.MergeInt64(CInt(clsNewTagList(80)), CInt(clsNewTagList(84)))
+            Return NumberOperations.MergeInt64(CInt(clsNewTagList(FileTag.Stat_Transferred)), CInt(clsNewTagList(FileTag.Stat_TransferredHigh)))
         End Get
         Set(ByVal value As Long)
-            clsNewTagList(80) = NumberOperations.GetLowInt64(value)
-            clsNewTagList(84) = NumberOperations.GetHiInt64(value)
+            clsNewTagList(FileTag.Stat_Transferred) = NumberOperations.GetLowInt64(value)
+            clsNewTagList(FileTag.Stat_TransferredHigh) = NumberOperations.GetHiInt64(value)
         End Set
     End Property
     ''' <summary>
@@ -553,42 +553,42 @@ Public Class clsKnownMetRecord
     ''' </summary>
     Public Property statTransferredLo() As Int32
         Get
-            Return CInt(clsNewTagList(80))
+            Return CInt(clsNewTagList(FileTag.Stat_Transferred))
         End Get
         Set(ByVal Value As Int32)
-            clsNewTagList(80) = CInt(Value)
+            clsNewTagList(FileTag.Stat_Transferred) = CInt(Value)
         End Set
     End Property
     Public Property statTransferredHi() As Int32
         Get
-            Return CInt(clsNewTagList(84))
+            Return CInt(clsNewTagList(FileTag.Stat_TransferredHigh))
         End Get
         Set(ByVal Value As Int32)
-            clsNewTagList(84) = CInt(Value)
+            clsNewTagList(FileTag.Stat_TransferredHigh) = CInt(Value)
         End Set
     End Property
     Public Property statRequested() As Integer
         Get
-            Return CInt(clsNewTagList(81))
+            Return CInt(clsNewTagList(FileTag.Stat_Requests))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(81) = Value
+            clsNewTagList(FileTag.Stat_Requests) = Value
         End Set
     End Property
     Public Property statAccepted() As Integer
         Get
-            Return CInt(clsNewTagList(82))
+            Return CInt(clsNewTagList(FileTag.Stat_Accepted))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(82) = Value
+            clsNewTagList(FileTag.Stat_Accepted) = Value
         End Set
     End Property
     Public Property Catagory() As Integer
         Get
-            Return CInt(clsNewTagList(83))
+            Return CInt(clsNewTagList(FileTag.Category))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(83) = Value
+            clsNewTagList(FileTag.Category) = Value
         End Set
     End Property
     Public Property Crc32() As String
@@ -697,67 +697,67 @@ Public Class clsKnownMetRecord
     End Property
     Public Property KadLastPublishKey() As Integer 'Tag 32
         Get
-            Return CInt(clsNewTagList(32))
+            Return CInt(clsNewTagList(FileTag.KadLastPublishKey))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(32) = Value
+            clsNewTagList(FileTag.KadLastPublishKey) = Value
         End Set
     End Property
     Public Property KadLastPublishSrc() As Integer
         Get
-            Return CInt(clsNewTagList(33)) 'Doesn't Seem to be used
+            Return CInt(clsNewTagList(FileTag.KadLastPublishSrc)) 'Doesn't Seem to be used
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(33) = Value
+            clsNewTagList(FileTag.KadLastPublishSrc) = Value
         End Set
     End Property
 
     Public Property Media_Artist() As String
         Get
-            Return CStr(clsNewTagList(208))
+            Return CStr(clsNewTagList(FileTag.Media_Artist))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(208) = Value
+            clsNewTagList(FileTag.Media_Artist) = Value
         End Set
     End Property
     Public Property Media_Album() As String
         Get
-            Return CStr(clsNewTagList(209))
+            Return CStr(clsNewTagList(FileTag.Media_Album))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(209) = Value
+            clsNewTagList(FileTag.Media_Album) = Value
         End Set
     End Property
     Public Property Media_Title() As String
         Get
-            Return CStr(clsNewTagList(210))
+            Return CStr(clsNewTagList(FileTag.Media_Title))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(210) = Value
+            clsNewTagList(FileTag.Media_Title) = Value
         End Set
     End Property
     Public Property Media_Length() As Integer
         Get
-            Return CInt(clsNewTagList(211))
+            Return CInt(clsNewTagList(FileTag.Media_Length))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(211) = Value
+            clsNewTagList(FileTag.Media_Length) = Value
         End Set
     End Property
     Public Property Media_Bitrate() As Integer
         Get
-            Return CInt(clsNewTagList(212))
+            Return CInt(clsNewTagList(FileTag.Media_Bitrate))
         End Get
         Set(ByVal Value As Integer)
-            clsNewTagList(212) = Value
+            clsNewTagList(FileTag.Media_Bitrate) = Value
         End Set
     End Property
     Public Property Media_Codec() As String
         Get
-            Return CStr(clsNewTagList(213))
+            Return CStr(clsNewTagList(FileTag.Media_Codec))
         End Get
         Set(ByVal Value As String)
-            clsNewTagList(213) = Value
+            clsNewTagList(FileTag.Media_Codec) = Value
         End Set
     End Property
     Public Property MergeDupe() As Boolean
