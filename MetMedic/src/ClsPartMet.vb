@@ -170,7 +170,7 @@ Public Class ClsPartMet
 
 
     Public Sub LoadfromDir(ByVal PartMetDirectory As String)
-        Dim tmpPartMet As String
+        Dim PartPath As String
         Dim PartMetEntry As Integer
         Dim UpperBound As Integer
         Dim PartMets() As String = IO.Directory.GetFiles(PartMetDirectory, "*.part.met")
@@ -180,12 +180,12 @@ Public Class ClsPartMet
             Dim foundmet As Boolean = False
             Dim parts() As String = IO.Directory.GetFiles(PartMetDirectory, "*.part")
             For x = 0 To parts.GetUpperBound(0)
-                tmpPartMet = parts(x)
+                PartPath = parts(x)
                 ' The expected met name is the .part path plus ".met".
-                Dim tmpPartMetNoPart As String = parts(x) & ".met"
-                foundmet = IO.File.Exists(tmpPartMetNoPart)
+                Dim PartMetPath As String = parts(x) & ".met"
+                foundmet = IO.File.Exists(PartMetPath)
                 ' Only non-empty .part files that have no .part.met next to them count as orphans.
-                If foundmet = False And FileLen(tmpPartMet) > 0 Then
+                If foundmet = False And FileLen(PartPath) > 0 Then
                     Dim tmpPartMetBak As String = parts(x) & ".met.bak"
                     If IO.File.Exists(tmpPartMetBak) Then
                         Dim BakpartMetRec As New ClsPartMetRecord
@@ -193,28 +193,28 @@ Public Class ClsPartMet
                         If Result = 0 Then
                             ' A backup whose FileSize equals the .part length is a close match.
                             ' The name-only case below defaults to No.
-                            If FileLen(tmpPartMet) = CIntLng(BakpartMetRec.FileSize) Then
-                                Result = MsgBox("Metmedic has found an orphaned part.met file : " & tmpPartMet & ControlChars.NewLine & "And has also found a readable part.met.bak file matching its size: " & tmpPartMetBak & ControlChars.NewLine & "Do you want to rename this part.met.bak file automatically, to allow emule to continue its downloading? There is a chance, a slim one, that this is not the correct part.met file for this part, but what else are you going to do with it? Rename?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Look what i found")
+                            If FileLen(PartPath) = CIntLng(BakpartMetRec.FileSize) Then
+                                Result = MsgBox("Metmedic has found an orphaned part.met file : " & PartPath & ControlChars.NewLine & "And has also found a readable part.met.bak file matching its size: " & tmpPartMetBak & ControlChars.NewLine & "Do you want to rename this part.met.bak file automatically, to allow emule to continue its downloading? There is a chance, a slim one, that this is not the correct part.met file for this part, but what else are you going to do with it? Rename?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Look what i found")
                                 If Result = MsgBoxResult.Yes Then
-                                    IO.File.Move(tmpPartMetBak, tmpPartMetNoPart)
+                                    IO.File.Move(tmpPartMetBak, PartMetPath)
                                     ' The restored .part.met is appended to PartMets so the
                                     ' loading loop below parses it with the rest.
                                     Dim size As Integer = PartMets.GetUpperBound(0) + 1
                                     ReDim Preserve PartMets(size)
-                                    PartMets(size) = tmpPartMetNoPart
+                                    PartMets(size) = PartMetPath
                                 End If
                             Else
-                                Result = MsgBox("Metmedic has found an orphaned part.met file : " & tmpPartMet & ControlChars.NewLine & "And has also found a readable part.met.bak file matching its name (NOT size): " & tmpPartMetBak & ControlChars.NewLine & "Do you want to rename this part.met.bak file automatically, to allow emule to continue its downloading? There is a moderate chance that this is not the correct part.met file for this part, but what else are you going to do with it? Rename?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Look what i found")
+                                Result = MsgBox("Metmedic has found an orphaned part.met file : " & PartPath & ControlChars.NewLine & "And has also found a readable part.met.bak file matching its name (NOT size): " & tmpPartMetBak & ControlChars.NewLine & "Do you want to rename this part.met.bak file automatically, to allow emule to continue its downloading? There is a moderate chance that this is not the correct part.met file for this part, but what else are you going to do with it? Rename?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Look what i found")
                                 If Result = MsgBoxResult.Yes Then
-                                    IO.File.Move(tmpPartMetBak, tmpPartMetNoPart)
+                                    IO.File.Move(tmpPartMetBak, PartMetPath)
                                     Dim size As Integer = PartMets.GetUpperBound(0) + 1
                                     ReDim Preserve PartMets(size)
-                                    PartMets(size) = tmpPartMetNoPart
+                                    PartMets(size) = PartMetPath
                                 End If
                             End If
                         End If
                     Else
-                        Result = MsgBox("Metmedic has found an orphaned part.met file : " & tmpPartMet & ControlChars.NewLine & "But can find no matching part.met files. This could be either a lost download, or a finished download." & ControlChars.NewLine & "If its a lost download, then youll need to recover it using the repair window.. I cant do it automatically because it needs a new part.met file." & ControlChars.NewLine & "If its a finished download, and youve recently finished a download but dont know where it is, try renaming this file to that filename.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Look what i found")
+                        Result = MsgBox("Metmedic has found an orphaned part.met file : " & PartPath & ControlChars.NewLine & "But can find no matching part.met files. This could be either a lost download, or a finished download." & ControlChars.NewLine & "If its a lost download, then youll need to recover it using the repair window.. I cant do it automatically because it needs a new part.met file." & ControlChars.NewLine & "If its a finished download, and youve recently finished a download but dont know where it is, try renaming this file to that filename.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Look what i found")
                     End If
                 End If
             Next

@@ -198,8 +198,7 @@ True, CriticalMissing, "Missing Shared Dirs..")
     Dim WrSection As ClientStruct
     ' 32 "0" digits become 16 Chr(0) characters, so a missing or wrong-length hash is written as
     ' 16 zero bytes and the record keeps its width.
-    Dim FourTimesTooLongString As String = New String(CChar("0"), 32)
-    Dim TmpHash As String = StringtoBytes(FourTimesTooLongString)
+    Dim TmpHash As String = StringtoBytes(New String("0"c, 32))
     If ClientDatabase.List(Id).UserHash Is Nothing Then
       FilePut(FileNo, TmpHash)
     ElseIf ClientDatabase.List(Id).UserHash.Length <> 16 Then
@@ -286,7 +285,7 @@ True, CriticalMissing, "Missing Shared Dirs..")
     FilePut(FileNo, WrFriend.LastPort)
     FilePut(FileNo, WrFriend.LastSeen)
     FilePut(FileNo, WrFriend.LastChatted)
-    FilePut(FileNo, CInt(1))
+    FilePut(FileNo, 1)
     WriteTag(WrFriend.Name, CByte(1), FileNo)
   End Function
 

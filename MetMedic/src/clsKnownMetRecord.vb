@@ -298,7 +298,7 @@ Public Class clsKnownMetRecord
         ' Remember where the tag count goes. A zero is written there first and patched once we
         ' know how many tags were really written.
         Dim pos2 As Integer = Seek(1)
-        FilePut(FileNo, CInt(0))
+        FilePut(FileNo, 0)
 
         'Number of Tags
         For ctr2 = 0 To clsNewTagList.clsTagArray.Count - 1
