@@ -8,7 +8,7 @@ Public Class ClsTagTests
         RunAsProgram()
     End Sub
 
-    Private Shared Sub Name(ByVal W As BinaryWriter, ByVal Text As String)
+    Private Shared Sub LengthPrefixed(ByVal W As BinaryWriter, ByVal Text As String)
         W.Write(CShort(Text.Length))
         W.Write(Encoding.ASCII.GetBytes(Text))
     End Sub
@@ -23,15 +23,15 @@ Public Class ClsTagTests
                 W.Write(Encoding.ASCII.GetBytes("0123456789ABCDEF"))      ' hash
                 W.Write(CShort(0))                                        ' no part hashes
                 W.Write(9)                                                ' tag count
-                W.Write(CByte(2)) : Name(W, Chr(1)) : Name(W, "a file.avi")      ' string, ident
-                W.Write(CByte(3)) : Name(W, Chr(2)) : W.Write(123456789)        ' dword, ident
-                W.Write(CByte(4)) : Name(W, Chr(&H15)) : W.Write(1.5F)          ' float, ident
-                W.Write(CByte(2)) : Name(W, "comment") : Name(W, "some text")   ' string, named
-                W.Write(CByte(3)) : Name(W, "bitrate") : W.Write(128)           ' dword, named
-                W.Write(CByte(4)) : Name(W, "rate") : W.Write(-2.25F)           ' float, named
+                W.Write(CByte(2)) : LengthPrefixed(W, Chr(1)) : LengthPrefixed(W, "a file.avi")      ' string, ident
+                W.Write(CByte(3)) : LengthPrefixed(W, Chr(2)) : W.Write(123456789)        ' dword, ident
+                W.Write(CByte(4)) : LengthPrefixed(W, Chr(&H15)) : W.Write(1.5F)          ' float, ident
+                W.Write(CByte(2)) : LengthPrefixed(W, "comment") : LengthPrefixed(W, "some text")   ' string, named
+                W.Write(CByte(3)) : LengthPrefixed(W, "bitrate") : W.Write(128)           ' dword, named
+                W.Write(CByte(4)) : LengthPrefixed(W, "rate") : W.Write(-2.25F)           ' float, named
                 W.Write(CByte(1)) : W.Write(Encoding.ASCII.GetBytes("FEDCBA9876543210")) ' 16 characters
-                W.Write(CByte(3)) : Name(W, Chr(9) & "0") : W.Write(100)        ' gap start
-                W.Write(CByte(3)) : Name(W, Chr(10) & "0") : W.Write(300)       ' gap end
+                W.Write(CByte(3)) : LengthPrefixed(W, Chr(9) & "0") : W.Write(100)        ' gap start
+                W.Write(CByte(3)) : LengthPrefixed(W, Chr(10) & "0") : W.Write(300)       ' gap end
             End Using
             Dim Original As Byte() = Data.ToArray()
             File.WriteAllBytes(Temp.Item("1.part.met"), Original)

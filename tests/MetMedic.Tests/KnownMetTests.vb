@@ -160,7 +160,7 @@ Public Class KnownMetTests
                                         End Function)
         Assert.True(finished)
     End Sub
-    Private Shared Function Hex(ByVal file As String) As String
+    Private Shared Function Md5Hex(ByVal file As String) As String
         Return BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(IO.File.ReadAllBytes(file))).Replace("-", "")
     End Function
     Private Shared Function Crc(ByVal file As String) As String
@@ -385,13 +385,13 @@ Public Class KnownMetTests
             LoadKnown()
             HashAll()
             Dim movie = KnownMetDatabase.Item(CInt(Row("Movie One.avi").Tag))
-            Assert.Equal(Hex(P("incoming/Movie One.avi")), ToHex(movie.Md5))
+            Assert.Equal(Md5Hex(P("incoming/Movie One.avi")), ToHex(movie.Md5))
             Assert.Equal(Crc(P("incoming/Movie One.avi")), ToHex(movie.Crc32))
             Assert.True(File.Exists(Path.Combine(ProgramDir, "hashset.bin")))
             ReDim MainModule.HashSet(0)
             LoadKnown()
             Assert.Equal(Crc(P("shared/notes.txt")), Row("notes.txt").SubItems(5).Text)
-            Assert.Equal(Hex(P("cat1/song.mp3")), Row("song.mp3").SubItems(4).Text)
+            Assert.Equal(Md5Hex(P("cat1/song.mp3")), Row("song.mp3").SubItems(4).Text)
             Assert.Equal("", Row("partial.zip").SubItems(5).Text)
             End Sub)
     End Sub
@@ -540,7 +540,7 @@ Public Class KnownMetTests
                 Assert.Equal(2, R.PartHistory.Count)
                 Assert.Equal({1, 2, 4}, {R.PartHistory(2).Start, R.PartHistory(2).Finish, R.PartHistory(2).Count})
                 Assert.Equal(9, R.PartHistoryPeakCount)
-                Assert.Equal("odd", R.UnknownTags(1).String1.ToString)
+                Assert.Equal("odd", R.UnknownTags(1).String1)
                 Assert.Equal(CSng(2.5), R.clsNewTagList(&H30))
                 Assert.Equal(3603, Rip({Named("length", "1:00:03")}).Media_Length)
                 ' Failures: a length that is no number, a tag count out of range, an unknown tag type.
@@ -598,7 +598,7 @@ Public Class KnownMetTests
                 Pending.Enqueue(Press("Cancel"))
                 Assert.False(MetFile.BackupFile(Target))
                 Assert.Equal("keep", File.ReadAllText(Target))
-                Assert.True(File.Exists(P("out/k.met")) AndAlso Not MetFile.BackupFile(P("out/none.met")) = False)
+                Assert.True(File.Exists(P("out/k.met")) AndAlso MetFile.BackupFile(P("out/none.met")))
             End Sub)
     End Sub
 #End Region
