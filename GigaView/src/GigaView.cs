@@ -54,6 +54,11 @@ namespace GigaView
         private static Boolean eor = false;
 
         private static Boolean debug = false;
+        /// <summary>
+        /// Names and messages keep the first byte of each two-byte character, which for characters
+        /// up to U+00FF is their ISO-8859-1 code.
+        /// </summary>
+        private static readonly Encoding latin1 = Encoding.GetEncoding("iso-8859-1");
 
         public GigaView()
         {
@@ -167,7 +172,6 @@ void WalkDirectoryTree(System.IO.DirectoryInfo root)
                 // Each log reopens the TSV for appending, so its rows land after the header and
                 // after the rows of earlier logs.
                 System.IO.StreamWriter SwOF = FileOut.AppendText();
-                Encoding latin1 = Encoding.GetEncoding("iso-8859-1");
 
                 // Part of the file name is Sender id, then receiver id
                 int LastBackSlash = CONFile.FullName.LastIndexOf(Path.DirectorySeparatorChar);
@@ -644,7 +648,7 @@ private String ProcessMessage(FileStream Source)
         junk = Source.ReadByte();            //Unicode is 1 byte per char on alternate bytes
     }
 
-    scmessage = Encoding.GetEncoding("iso-8859-1").GetString(cmessage);
+    scmessage = latin1.GetString(cmessage);
     if (debug) return scmessage;
 
     return scmessage;
