@@ -98,10 +98,11 @@ Public Class ClsKnownMerge
                 'if full dups then easy, we keep one or the other with the biggest stats numbers
                 'if the hash matches but the timestamp is different, we make the new file a "dupe/duplicate" of the original
                 'if the hash matches but the path/filepart is different, we make the "dupe/duplicate" a non-existing file
-                Found = True
+                If clsMergeDupes = True Then Found = True
                 ' The hash already matched here, so this tests for the same path and file name as
                 ' well.
                 If KnownMetTemp.Path = Item.Path And KnownMetTemp.Hash = Item.Hash And KnownMetTemp.FileName = Item.FileName Then
+                    Found = True
                     'we're a full duplicate. . but the times can be different
                     If clsMergeDupes = True Then
                         ' The swap leaves the later of the two times on the entry that stays in
@@ -172,7 +173,7 @@ Public Class ClsKnownMerge
 
             End If
         Next KnownKey
-        ' Only a hash not seen before gets a new id and a slot; both lists are appended together
+        ' Only a record not taken into an existing entry gets a new id and a slot; both lists are appended together
         ' so position k in one still matches position k in the other.
         If Not Found Then
 
@@ -321,53 +322,58 @@ Public Class ClsKnownMerge
         Clear()
         BinaryID = FreeFile()
         FileOpen(BinaryID, Filename, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
-        ' The file starts with one version byte, then a 4-byte Integer count of entries, then the
-        ' records.
-        FileGet(BinaryID, FileVersion)
-        ' Any version other than 14 can still be read if the user answers Yes.
-        If FileVersion <> MetVersion.Known Then
-            error_Renamed = MsgBox("ClsKnownMet.LoadFile: Known.met version (" & FileVersion & ") is unsupported. Email it to AlriRix and he'll have a look. Want to try and load it anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Damn")
-            If error_Renamed = MsgBoxResult.No Then FileClose(New Integer() {BinaryID}) : Exit Sub
-        End If
-
-        FileGet(BinaryID, EntryCount)
-
-        IncreaseSize(EntryCount + 1)
-        Dim housPercentage As Single
-        Dim NewItem As ListViewItem
-        ProgressBar.InitProgressBar(Nothing)
-        ' With a count of 0 the loop does not run and the list stays empty.
-        For Known = 1 To EntryCount
-            housPercentage = Known * (1.0 / EntryCount)
-            ProgressBar.UpdateProgressBar(housPercentage)
-
-            KnownMetRecord = New clsKnownMetRecord()
-            KnownMetRecord.RipFromFile(error_Renamed, True, BinaryID)
-            ' The records added before the failing one stay in the list.
-            If error_Renamed <> 0 Then
-                error_Renamed = MsgBox("ClsKnownMet.LoadFile: RipKnownMetSection reported an error reading an entry from the file.. Will halt the process")
-                FileClose(New Integer() {BinaryID})
-                Exit Sub
+        Try
+            ' The file starts with one version byte, then a 4-byte Integer count of entries, then the
+            ' records.
+            FileGet(BinaryID, FileVersion)
+            ' Any version other than 14 can still be read if the user answers Yes.
+            If FileVersion <> MetVersion.Known Then
+                error_Renamed = MsgBox("ClsKnownMet.LoadFile: Known.met version (" & FileVersion & ") is unsupported. Email it to AlriRix and he'll have a look. Want to try and load it anyway?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Damn")
+                If error_Renamed = MsgBoxResult.No Then FileClose(New Integer() {BinaryID}) : Exit Sub
             End If
 
-            For Share = 0 To ShareList.GetUpperBound(0)
-                ' Matching is by file name only; when the same name is in several shared folders,
-                ' the first listed folder gives the path.
-                If KnownMetRecord.FileName = System.IO.Path.GetFileName(ShareList(Share)) Then
-                    ' The stored path always ends in a separator (a backslash on Windows).
-                    KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & System.IO.Path.DirectorySeparatorChar
-                    KnownMetRecord.FileExists = True
-                    Exit For
+            FileGet(BinaryID, EntryCount)
+
+            IncreaseSize(EntryCount + 1)
+            Dim housPercentage As Single
+            Dim NewItem As ListViewItem
+            ProgressBar.InitProgressBar(Nothing)
+            ' With a count of 0 the loop does not run and the list stays empty.
+            For Known = 1 To EntryCount
+                housPercentage = Known * (1.0 / EntryCount)
+                ProgressBar.UpdateProgressBar(housPercentage)
+
+                KnownMetRecord = New clsKnownMetRecord()
+                KnownMetRecord.RipFromFile(error_Renamed, True, BinaryID)
+                ' The records added before the failing one stay in the list.
+                If error_Renamed <> 0 Then
+                    error_Renamed = MsgBox("ClsKnownMet.LoadFile: RipKnownMetSection reported an error reading an entry from the file.. Will halt the process")
+                    FileClose(New Integer() {BinaryID})
+                    Exit Sub
                 End If
-            Next Share
+
+                For Share = 0 To ShareList.GetUpperBound(0)
+                    ' Matching is by file name only; when the same name is in several shared folders,
+                    ' the first listed folder gives the path.
+                    If KnownMetRecord.FileName = System.IO.Path.GetFileName(ShareList(Share)) Then
+                        ' The stored path always ends in a separator (a backslash on Windows).
+                        KnownMetRecord.Path = System.IO.Path.GetDirectoryName(ShareList(Share)) & System.IO.Path.DirectorySeparatorChar
+                        KnownMetRecord.FileExists = True
+                        Exit For
+                    End If
+                Next Share
 
             
-            ' Progress runs from 1/EntryCount up to 1.
-            housPercentage = Known / EntryCount
-            ProgressBar.UpdateProgressBar(housPercentage)
+                ' Progress runs from 1/EntryCount up to 1.
+                housPercentage = Known / EntryCount
+                ProgressBar.UpdateProgressBar(housPercentage)
 
-            AddItem(KnownMetRecord)
-        Next Known
+                AddItem(KnownMetRecord)
+            Next Known
+        Catch
+            FileClose(New Integer() {BinaryID})
+            Throw
+        End Try
         FileClose(New Integer() {BinaryID})
     End Sub
 

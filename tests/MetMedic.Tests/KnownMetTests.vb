@@ -488,7 +488,7 @@ Public Class KnownMetTests
                 Member(fm, "CmbPathLeft").Text = P("emule/known.met")
                 Member(fm, "CmbPathRight").Text = P("emule/other.met")
                 CallHandler(fm, "BtnProcess_Click")
-                Assert.Equal(5, left.Items.Count)
+                Assert.Equal(6, left.Items.Count)
                 Assert.Equal(2, right.Items.Count)
                 Assert.Equal({Color.Blue}, left.Items.Cast(Of ListViewItem).Concat(right.Items.Cast(Of ListViewItem)).Where(Function(i) i.Text = "Movie One.avi").Select(Function(i) i.ForeColor).Distinct().ToArray())
                 right.Items(1).Focused = True
@@ -510,7 +510,7 @@ Public Class KnownMetTests
             Assert.Equal("Movie One.avi", focusAfterLeftKey)
             Assert.Equal("Movie One.avi", focusAfterPageDown)
             LoadKnown(P("out/left.met"))
-            Assert.Equal({"Movie One.avi", "song.mp3", "missing.iso", "partial.zip", "other.bin"}, Names())
+            Assert.Equal({"Movie One.avi", "song.mp3", "missing.iso", "missing copy.iso", "partial.zip", "other.bin"}, Names())
             LoadKnown(P("out/right.met"))
             Assert.Equal({"Movie One.avi", "notes.txt"}, Names())
             End Sub)
