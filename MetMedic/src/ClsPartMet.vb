@@ -92,7 +92,7 @@ Public Class ClsPartMet
         TmpLi.SubItems.Add(PM.PartFileName)
         TmpLi.SubItems.Add(x) 'Filesize left!
         TmpLi.Tag = DatabaseId
-        If CatLoaded = True Then
+        If CatLoaded = True AndAlso PM.Catagory >= 0 AndAlso PM.Catagory <= CategoryList.GetUpperBound(0) Then
             ' Categories are stored at 1..Count, so category 0 reads the unused slot 0 and shows
             ' an empty title.
             TmpLi.SubItems.Add(CategoryList(PM.Catagory).Title)
@@ -132,40 +132,43 @@ Public Class ClsPartMet
         Dim PartMetEntry As Integer
         PartMetEntry = FreeFile()
         FileOpen(PartMetEntry, PartMetFileName, OpenMode.Binary, OpenAccess.Read)
-        FileGet(PartMetEntry, PartMetVer)
-        ' Yes is preset so a version byte of &HE0 loads without a prompt. Only the zero and
-        ' unknown cases ask.
-        Result = MsgBoxResult.Yes
-        Dim tmpString As String
-        Select Case PartMetVer
-            Case 0
-                tmpString = "Part.met: Note: " & PartMetFileName & " version byte is zero. This could mean this met file is empty (all 0's, or corrupted). Want to try and load anyway?" & ControlChars.CrLf & "Press cancel to suppress these dialogs and take default action (No)."
-                If SuppressMsgs = False Then
-                    Result = MessageBox.Show(tmpString, "Bleep!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
-                Else : Result = MsgBoxResult.No
-                End If
-                Form1.DefInstance.LogEntry(tmpString, SuppressMsgs, False, "Alert..")
-            Case MetVersion.Part 'as intended.
-            Case Else
-                tmpString = "Part.met: Note: " & PartMetFileName & " version is unsupported. It may work or may not work. Want to process anyway?" & ControlChars.CrLf & "Press cancel to suppress these dialogs and take default action (No)."
-                If SuppressMsgs = False Then
-                    Result = MessageBox.Show(tmpString, "Danger!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
-                Else : Result = MsgBoxResult.No
-                End If
-                Form1.DefInstance.LogEntry(tmpString, True, False, "Alert..")
-        End Select
-        ' Only Yes loads the record. No and Cancel both skip it, and the file is still closed
-        ' below.
-        If Result = MsgBoxResult.Cancel Then
-            SuppressMsgs = True
-        ElseIf Result = MsgBoxResult.Yes Then
-            GetFromFile.RipFromFile(Result, PartMetEntry)
-            GetFromFile.Path = PartMetFileName
-            GetFromFile.PartFileExists = (IO.File.Exists(MetFile.StripDirFromString(PartMetFileName) & GetFromFile.PartFileName))
-            Me.AddItem(GetFromFile, False)
-            PartMetCount += 1
-        End If
+        Try
+            FileGet(PartMetEntry, PartMetVer)
+            ' Yes is preset so a version byte of &HE0 loads without a prompt. Only the zero and
+            ' unknown cases ask.
+            Result = MsgBoxResult.Yes
+            Dim tmpString As String
+            Select Case PartMetVer
+                Case 0
+                    tmpString = "Part.met: Note: " & PartMetFileName & " version byte is zero. This could mean this met file is empty (all 0's, or corrupted). Want to try and load anyway?" & ControlChars.CrLf & "Press cancel to suppress these dialogs and take default action (No)."
+                    If SuppressMsgs = False Then
+                        Result = MessageBox.Show(tmpString, "Bleep!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+                    Else : Result = MsgBoxResult.No
+                    End If
+                    Form1.DefInstance.LogEntry(tmpString, SuppressMsgs, False, "Alert..")
+                Case MetVersion.Part 'as intended.
+                Case Else
+                    tmpString = "Part.met: Note: " & PartMetFileName & " version is unsupported. It may work or may not work. Want to process anyway?" & ControlChars.CrLf & "Press cancel to suppress these dialogs and take default action (No)."
+                    If SuppressMsgs = False Then
+                        Result = MessageBox.Show(tmpString, "Danger!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+                    Else : Result = MsgBoxResult.No
+                    End If
+                    Form1.DefInstance.LogEntry(tmpString, True, False, "Alert..")
+            End Select
+            ' Only Yes loads the record. No and Cancel both skip it, and the file is still closed
+            ' below.
+            If Result = MsgBoxResult.Cancel Then
+                SuppressMsgs = True
+            ElseIf Result = MsgBoxResult.Yes Then
+                GetFromFile.RipFromFile(Result, PartMetEntry)
+                GetFromFile.Path = PartMetFileName
+                GetFromFile.PartFileExists = (IO.File.Exists(MetFile.StripDirFromString(PartMetFileName) & GetFromFile.PartFileName))
+                Me.AddItem(GetFromFile, False)
+                PartMetCount += 1
+            End If
+        Finally
         FileClose(PartMetEntry)
+        End Try
     End Function
 
 

@@ -70,7 +70,7 @@ Public Class DownloadsTests
         Part(T.Item("001.part"), 20000, {})
         PartMet(T.Item("002.part.met"), "song.mp3", 5000000, "002.part", 2500000, {2500000, 4999999}, 2)
         Part(T.Item("002.part"), 1000, {})
-        PartMet(T.Item("003.part.met"), "not started.zip", 800000, "003.part", 0, {0, 800000})
+        PartMet(T.Item("003.part.met"), "not started.zip", 800000, "003.part", 0, {0, 800000}, 3)
         Part(T.Item("004.part"), 3000, {})
         PartMet(T.Item("004.part.met.bak"), "orphan.avi", 3000, "004.part", 1000, {1000, 2999})
         Part(T.Item("005.part"), 4000, {})
@@ -159,6 +159,7 @@ Public Class DownloadsTests
                            Assert.Equal(Color.FromArgb(255, 255, 0, 0), Movie.ForeColor)
                            Assert.Equal(Color.FromArgb(255, 0, 0, 255), Row("song.mp3").ForeColor)
                            Assert.Equal(Color.Black, Row("not started.zip").BackColor)
+                           Assert.Equal("", Row("not started.zip").SubItems(10).Text)
                            Assert.Equal("orphan.avi", Row("orphan.avi").Text)
                        End Sub)
         End Using
