@@ -63,7 +63,7 @@ Partial Friend Class Form1
 		End If
 
 		'LOG MESSAGE------------------------------------------------------------------------------
-		If lastItem > 1 Then
+		If lastItem > 0 Then
 			If LogSt = LvLog.Items(lastItem - 1).SubItems(2).Text Then
 				' The count column only ever holds numbers written by this sub, so CInt can parse
 				' it.
@@ -454,10 +454,12 @@ Partial Friend Class Form1
 		' Grid lines come every 9500 * 1024 = 9,728,000 bytes, starting at byte 1. A
 		' 30,000,000-byte file gets lines at 1, 9,728,001, 19,456,001 and 29,184,001.
 		If MaxPR >= (9500 * 1024) Then
-			For I = 1 To MaxPR Step (9500 * 1024)
-				Tmp = I * PicRatio
-				ProgBar.DrawLine(New Pen(Color.FromArgb(128, 255, 255, 255)), CSng(Tmp), 0, CSng(Tmp), PbarArea.Height)
-			Next I
+			Using GridPen As New Pen(Color.FromArgb(128, 255, 255, 255))
+				For I = 1 To MaxPR Step (9500 * 1024)
+					Tmp = I * PicRatio
+					ProgBar.DrawLine(GridPen, CSng(Tmp), 0, CSng(Tmp), PbarArea.Height)
+				Next I
+			End Using
 		End If
 	End Sub
 #End Region
@@ -668,6 +670,7 @@ Partial Friend Class Form1
 
 				bsh = New SolidBrush(Color.FromArgb(255, 0, CInt(204 * (1 - cnt)), 255))
 				ProgBar.FillRectangle(bsh, x1, y1, x2, y2) ' draw bar representing file part down
+				bsh.Dispose()
 			Next ' fo all gaps
 			'===============================================================================
 
@@ -675,10 +678,12 @@ Partial Friend Class Form1
 		End If
 
 		If MaxPR >= (9500 * 1024) Then ' draw division grid if big file
-			For I = 1 To MaxPR Step (9500 * 1024)
-				Dim x1 As Single = I * PicRatio
-				ProgBar.DrawLine(New Pen(Color.FromArgb(128, 255, 255, 255)), x1, 0, x1, PbarArea.Height)
-			Next
+			Using GridPen As New Pen(Color.FromArgb(128, 255, 255, 255))
+				For I = 1 To MaxPR Step (9500 * 1024)
+					Dim x1 As Single = I * PicRatio
+					ProgBar.DrawLine(GridPen, x1, 0, x1, PbarArea.Height)
+				Next
+			End Using
 		End If
 
 	End Sub
@@ -688,7 +693,9 @@ Partial Friend Class Form1
 	Private Sub LvKnownFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvKnownFiles.SelectedIndexChanged
 		' Drawing on CreateGraphics is not part of the box's own Paint, so it is lost whenever the
 		' control repaints itself.
-		PaintProgressBarPH(PicMainProgBar.CreateGraphics)
+		Using PhGraphics As Graphics = PicMainProgBar.CreateGraphics
+			PaintProgressBarPH(PhGraphics)
+		End Using
 	End Sub
 
 End Class 'END OF FORM1
