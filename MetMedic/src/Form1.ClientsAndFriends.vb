@@ -464,6 +464,7 @@ Partial Friend Class Form1
         'Check file is there!
         If System.IO.File.Exists(CmbMainPath.Text) = False Then
             LogEntry("Friends: File not found.", True, False, "Alert..")
+            Exit Sub
         End If
 
         'Check we have correct file..
