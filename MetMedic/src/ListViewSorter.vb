@@ -257,10 +257,10 @@ Public Class ListViewSorter
                 TempInt = CompareInt(ServerBase(Item1).FileLimitHard, ServerBase(Item2).FileLimitHard)
             Case 8 'FilesPerUser
                 ' Tests for zero users before dividing. A server with no users sorts first
-                ' ascending, and if both have none the first one wins. Otherwise the ratio is
+                ' ascending, and if both have none they compare as equal. Otherwise the ratio is
                 ' compared, e.g. 5000 files / 100 users = 50.
                 If ServerBase(Item1).Users = 0 Then
-                    TempInt = -1
+                    TempInt = CompareInt(0, ServerBase(Item2).Users)
                 ElseIf ServerBase(Item2).Users = 0 Then
                     TempInt = 1
                 Else
@@ -358,7 +358,7 @@ Public Class ListViewSorter
     End Function
 
     ''' <summary>
-    ''' The text columns here pass LvKnownSortOrder to CompareString, but the final direction comes
+    ''' The text columns here pass LvKmmLeft to CompareString, and the final direction also comes
     ''' from LvKmmLeft.
     ''' </summary>
     Private Function CompKmmLeft(ByVal x As ListViewItem, ByVal y As ListViewItem) As Integer
@@ -376,7 +376,7 @@ Public Class ListViewSorter
 
         Select Case SortIndex
             Case 0
-                TempInt = CompareString(x.Text, y.Text, LvKnownSortOrder)
+                TempInt = CompareString(x.Text, y.Text, LvKmmLeft)
             Case 2
                 TempInt = CompareInt(Rec1.FileSize, Rec2.FileSize)
             Case 4
@@ -390,7 +390,7 @@ Public Class ListViewSorter
             Case 8
                 TempInt = Item1 - Item2
             Case Else
-                TempInt = CompareString(x.SubItems(SortIndex).Text, y.SubItems(SortIndex).Text, LvKnownSortOrder)
+                TempInt = CompareString(x.SubItems(SortIndex).Text, y.SubItems(SortIndex).Text, LvKmmLeft)
         End Select
 
         ' LvKmmLeft and LvKmmRight keep the two side-by-side lists' directions apart.
@@ -419,7 +419,7 @@ Public Class ListViewSorter
 
         Select Case SortIndex
             Case 0
-                TempInt = CompareString(x.Text, y.Text, LvKnownSortOrder)
+                TempInt = CompareString(x.Text, y.Text, LvKmmRight)
             Case 2
                 TempInt = CompareInt(Rec1.FileSize, Rec2.FileSize)
             Case 4
@@ -433,7 +433,7 @@ Public Class ListViewSorter
             Case 8
                 TempInt = Item1 - Item2
             Case Else
-                TempInt = CompareString(x.SubItems(SortIndex).Text, y.SubItems(SortIndex).Text, LvKnownSortOrder)
+                TempInt = CompareString(x.SubItems(SortIndex).Text, y.SubItems(SortIndex).Text, LvKmmRight)
         End Select
 
         Select Case LvKmmRight
@@ -534,8 +534,7 @@ Public Class ListViewSorter
     ''' <summary>
     ''' Empty strings end up after non-empty ones in both directions. Ascending forces the result to
     ''' 1 or -1, and Descending keeps String.Compare's result, which the caller then negates, e.g.
-    ''' Compare("", "a") &lt; 0 becomes &gt; 0. If both strings are empty, the St2 test runs last
-    ''' and gives -1.
+    ''' Compare("", "a") &lt; 0 becomes &gt; 0. If both strings are empty, the result is 0.
     ''' </summary>
     Function CompareString(ByVal St1 As String, ByVal St2 As String, Optional ByVal SrtOrder As SortOrder = SortOrder.None) As Integer
         Dim TempInt As Integer
@@ -544,6 +543,7 @@ Public Class ListViewSorter
         If SrtOrder = SortOrder.Ascending Then
             If St1.Length = 0 Then TempInt = 1
             If St2.Length = 0 Then TempInt = -1
+            If St1.Length = 0 And St2.Length = 0 Then TempInt = 0
         End If
         Return TempInt
     End Function
