@@ -1,8 +1,8 @@
 Option Compare Text
 
 ''' <summary>
-''' Option Compare Text makes every string = and &lt;&gt; in this file case-insensitive, including
-''' the hash lookups. Array.IndexOf is unaffected by it.
+''' Option Compare Text makes every string = and &lt;&gt; in this file case-insensitive. The hash
+''' lookups use StrComp with a binary comparison instead. Array.IndexOf is unaffected by it.
 ''' </summary>
 Module MainModule
     Public Const ClassID As String = "{60294470-6F39-4340-AEA8-66DCE5D38078}"
@@ -277,7 +277,7 @@ Module MainModule
         Dim HashCount As Integer
 
         FHandle = FreeFile()
-        If System.IO.Directory.Exists(Application.StartupPath & "\hashset.bin") Then
+        If System.IO.File.Exists(Application.StartupPath & "\hashset.bin") Then
             System.IO.File.Delete(Application.StartupPath & "\hashset.bin")
         End If
         HashCount = HashSet.GetUpperBound(0)
@@ -286,7 +286,7 @@ Module MainModule
         For Count = 1 To HashCount
             ' True writes each string with no length descriptor. Every entry needs exactly 16, 4
             ' and 16 characters here, or each later record shifts when read back. An entry created
-            ' by only one of the Add routines has its other checksum unset.
+            ' by only one of the Add routines has its other checksum filled with spaces.
             FilePut(FHandle, HashSet(Count).Hash, , True)
             FilePut(FHandle, HashSet(Count).Crc32, , True)
             FilePut(FHandle, HashSet(Count).MD5, , True)
@@ -295,7 +295,8 @@ Module MainModule
     End Sub
 
     ''' <summary>
-    ''' Linear search that returns the first match. An unknown hash gives "".
+    ''' Linear search that returns the first match. An unknown hash, or a checksum still filled with
+    ''' spaces, gives "".
     ''' </summary>
     Public Function GetHashSetCrc(ByRef InHash As String) As String
         Dim Count As Integer
@@ -303,7 +304,8 @@ Module MainModule
         GetHashSetCrc = ""
 
         For Count = 0 To HashSet.GetUpperBound(0)
-            If HashSet(Count).Hash = InHash Then
+            If StrComp(HashSet(Count).Hash, InHash, CompareMethod.Binary) = 0 Then
+                If StrComp(HashSet(Count).Crc32, Space4, CompareMethod.Binary) = 0 Then Return ""
                 Return HashSet(Count).Crc32
             End If
         Next Count
@@ -315,7 +317,8 @@ Module MainModule
         GetHashSetMd5 = ""
 
         For Count = 0 To HashSet.GetUpperBound(0)
-            If HashSet(Count).Hash = InHash Then
+            If StrComp(HashSet(Count).Hash, InHash, CompareMethod.Binary) = 0 Then
+                If StrComp(HashSet(Count).MD5, Space16, CompareMethod.Binary) = 0 Then Return ""
                 Return HashSet(Count).MD5
             End If
         Next Count
@@ -330,18 +333,19 @@ Module MainModule
         HashCount = HashSet.GetUpperBound(0)
 
         For Count = 0 To HashCount
-            If HashSet(Count).Hash = InHash Then
+            If StrComp(HashSet(Count).Hash, InHash, CompareMethod.Binary) = 0 Then
                 Found = True
                 Exit For
             End If
         Next Count
 
         ' After Exit For, Count still holds the matching index. A new hash is appended past the
-        ' current bound, copying the array once per insert, and its MD5 stays unset.
+        ' current bound, copying the array once per insert, and its MD5 is filled with spaces.
         If Not Found Then
             ReDim Preserve HashSet(HashCount + 1)
             HashSet(HashCount + 1).Hash = InHash
             HashSet(HashCount + 1).Crc32 = InCrc
+            HashSet(HashCount + 1).MD5 = Space16
         ElseIf Found = True Then
             HashSet(Count).Crc32 = InCrc
         End If
@@ -357,18 +361,19 @@ Module MainModule
         HashCount = HashSet.GetUpperBound(0)
 
         For Count = 0 To HashCount
-            If HashSet(Count).Hash = InHash Then
+            If StrComp(HashSet(Count).Hash, InHash, CompareMethod.Binary) = 0 Then
                 Found = True
                 Exit For
             End If
         Next Count
 
-        ' Same rule as the CRC version: Count is the matching index, and a new entry leaves Crc32
-        ' unset.
+        ' Same rule as the CRC version: Count is the matching index, and a new entry has Crc32
+        ' filled with spaces.
         If Not Found Then
             ReDim Preserve HashSet(HashCount + 1)
             HashSet(HashCount + 1).Hash = InHash
             HashSet(HashCount + 1).MD5 = InMd5
+            HashSet(HashCount + 1).Crc32 = Space4
         ElseIf Found = True Then
             HashSet(Count).MD5 = InMd5
         End If
@@ -449,6 +454,22 @@ Module MainModule
 
 #Region "Version checking"
 
+    Private Function CompareVersions(ByVal FirstVersion As String, ByVal SecondVersion As String) As Integer
+        Dim FirstParts() As String = FirstVersion.Split("."c)
+        Dim SecondParts() As String = SecondVersion.Split("."c)
+        Dim Count As Integer
+        Dim FirstValue, SecondValue As Integer
+
+        For Count = 0 To Math.Max(FirstParts.Length, SecondParts.Length) - 1
+            FirstValue = 0
+            SecondValue = 0
+            If Count < FirstParts.Length Then FirstValue = Integer.Parse(FirstParts(Count))
+            If Count < SecondParts.Length Then SecondValue = Integer.Parse(SecondParts(Count))
+            If FirstValue <> SecondValue Then Return FirstValue.CompareTo(SecondValue)
+        Next Count
+        Return 0
+    End Function
+
     Public Sub CheckVersion()
         Dim Results As String
         Dim VersionFromPage As String
@@ -480,9 +501,9 @@ Module MainModule
 
 
 
-            ' String.Compare works character by character, not by number, so "1.10.0" sorts before
-            ' "1.9.0".
-            Consequence = String.Compare(Application.ProductVersion, VersionFromPage)
+            ' Each dot-separated part is compared as a number, missing parts counting as 0, so
+            ' "1.10.0" sorts after "1.9.0".
+            Consequence = CompareVersions(Application.ProductVersion, VersionFromPage)
 
             If Consequence < 0 Then
                 Results = "Latest version detected on the webpage is v" & VersionFromPage & ". This program is out of date, and you should download the newest one. Do you want to go to the download page now?"

@@ -393,6 +393,18 @@ Public Class KnownMetTests
             Assert.Equal(Crc(P("shared/notes.txt")), Row("notes.txt").SubItems(5).Text)
             Assert.Equal(Md5Hex(P("cat1/song.mp3")), Row("song.mp3").SubItems(4).Text)
             Assert.Equal("", Row("partial.zip").SubItems(5).Text)
+            ' A hash set written with only the CRC known loads back in step, and the MD5 is still made later.
+            File.Delete(Path.Combine(ProgramDir, "hashset.bin"))
+            ReDim MainModule.HashSet(0)
+            CallHandler(F, "MnuKmetChecksumMd5_Click")
+            LoadKnown()
+            HashAll()
+            ReDim MainModule.HashSet(0)
+            LoadKnown()
+            Assert.Equal(Crc(P("shared/notes.txt")), Row("notes.txt").SubItems(5).Text)
+            CallHandler(F, "MnuKmetChecksumMd5_Click")
+            HashAll()
+            Assert.Equal(Md5Hex(P("shared/notes.txt")), ToHex(KnownMetDatabase.Item(CInt(Row("notes.txt").Tag)).Md5))
             End Sub)
     End Sub
 

@@ -193,7 +193,7 @@ Public Class OptionsNewsAboutTests
                 Dim Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
                 Probe.Start() : Dead = CType(Probe.LocalEndpoint, Net.IPEndPoint).Port : Probe.Stop()
                 Dim Cases As New Dictionary(Of String, String) From {
-                    {"0.1", "Youre probably a beta tester"}, {Application.ProductVersion, "You have the latest version."},
+                    {"0.1", "Youre probably a beta tester"}, {Application.ProductVersion, "You have the latest version."}, {Application.ProductVersion & ".0", "You have the latest version."},
                     {"9.9", "This program is out of date"}, {"", "There was an internet error"}}
                 For Each Entry As KeyValuePair(Of String, String) In Cases
                     File.WriteAllText(Page, "<html>MetMedic v" & Entry.Key & "<br></html>")
