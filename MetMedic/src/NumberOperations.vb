@@ -158,7 +158,7 @@ Module NumberOperations
         Dim tmpString As String
 
         strLeftPart = Int(Number)
-        strRightPart = CStr(Number - Int(Number))
+        strRightPart = CDbl(Number - Int(Number)).ToString("0.###############", Globalization.CultureInfo.InvariantCulture)
         If strLeftPart.Equals("0") And strRightPart.Equals("0") Then
             Return strLeftPart
         End If
@@ -544,7 +544,7 @@ Module NumberOperations
         Dim DelLen As Integer = Len(Delimiter)
         Dim i As Integer
         Dim LastFound As Integer
-        Dim tmpArray(InLen) As String
+        Dim tmpArray(InLen + 1) As String
 
         i = 0
         LastFound = 1
@@ -553,8 +553,8 @@ Module NumberOperations
             'Check for delimitor
             If Mid(InString, i, DelLen) = Delimiter Then
                 If ReturnEmpty = False And LastFound = i Then
-                    i += DelLen
-                    LastFound = i
+                    i += DelLen - 1
+                    LastFound = i + 1
                 Else
                     FoundCount += 1
                     tmpArray(FoundCount) = Mid(InString, LastFound, i - LastFound)
@@ -669,7 +669,7 @@ Module NumberOperations
         Num64.Int32Lo = LowInt
         Return Num64.Integer64
     End Function
-    Public Function SplitInt64(ByVal Number64 As Long, ByVal LowInt As Integer, ByVal HighInt As Integer)
+    Public Function SplitInt64(ByVal Number64 As Long, ByRef LowInt As Integer, ByRef HighInt As Integer)
         Dim Num64 As Union32and64
         Num64.Integer64 = Number64
         LowInt = Num64.Int32Lo
