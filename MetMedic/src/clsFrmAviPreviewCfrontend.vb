@@ -32,6 +32,7 @@ Friend Class clsFrmAviPreviewCfrontend
 		Form1.DefInstance.OpenFileDialog1.InitialDirectory = Prefs.PathLastUsedDir
 		Form1.DefInstance.OpenFileDialog1.CheckFileExists = True
 		Result = Form1.DefInstance.OpenFileDialog1.ShowDialog
+		If Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 		Dim s As String = Form1.DefInstance.OpenFileDialog1.FileName
 		Prefs.PathLastUsedDir = MetFile.StripDirFromString(s)
 		If Not s.Length = 0 And Not s = vbNullChar Then
@@ -138,7 +139,11 @@ Friend Class clsFrmAviPreviewCfrontend
 	End Sub
 	
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-		System.Diagnostics.Process.Start(TxtOut.Text)
+		Try
+			System.Diagnostics.Process.Start(TxtOut.Text)
+		Catch
+			Result = MsgBox("Cant open output file.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, "Damn")
+		End Try
 	End Sub
 	
 	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click

@@ -142,6 +142,7 @@ Public Class clsFrmPartMetTools
         Form1.DefInstance.OpenFileDialog1.InitialDirectory = MainModule.Prefs.PathLastUsedDir
         Form1.DefInstance.OpenFileDialog1.CheckFileExists = True
         Result = Form1.DefInstance.OpenFileDialog1.ShowDialog
+        If Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         str = Form1.DefInstance.OpenFileDialog1.FileName
         Prefs.PathLastUsedDir = System.IO.Path.GetFullPath(str)
 
