@@ -221,7 +221,7 @@ Public Class clsFrmIpFilterAdd
                             MyRight("00" & TxtIpEnd3.Text, 3) & "." & _
                             MyRight("00" & TxtIpEnd4.Text, 3) & " , "
 
-        CurLine = CurLine & MyRight("00" & TxtBlock.Text, 3) & " , " & TxtDescription.Text
+        CurLine = CurLine & ProcessByte(MyRight("00" & TxtBlock.Text, 3)) & " , " & TxtDescription.Text
 
         IpFilterDataBase.AddItem(CurLine)
         ' Closes without setting DialogResult, after the entry is already added.
