@@ -118,6 +118,7 @@ Partial Friend Class clsfrmAbout
                 ReDim MuleSoundByteArray(MuleSoundStream.Length)
                 MuleSoundStream.Read(MuleSoundByteArray, 0, Int(MuleSoundStream.Length))
             End If
+            MuleSoundStream.Close()
         End If
         ' Rnd returns a value in [0, 1), so about one load in five shows frmBug.
         If Rnd() * 100 < 20 Then
