@@ -146,6 +146,7 @@ Public Class clsfrmKnownMetMerger
     Sub KeyPressedLeft(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Dim isFound As Boolean
         If IniVerbose Then Form1.DefInstance.LogEntry("frmKnownMetManager.KeyPressedLeft: left key pressed, locating focused items mate in left listview.", True, False, "Alert..")
+        If LvLeft.FocusedItem Is Nothing Then Exit Sub
         '((((((((((((( PgDn   PgUp   RT ARROW   LFT ARROW     ))))))))))))))))))))
         Select Case e.KeyCode
             'Prior
@@ -203,6 +204,7 @@ Public Class clsfrmKnownMetMerger
         'Announce right window key presses
         Dim isFound As Boolean
         If IniVerbose Then Form1.DefInstance.LogEntry("frmKnownMetManager.KeyPressedRight: Right key pressed, locating focused items mate in right listview.", True, False, "Alert..")
+        If LvRight.FocusedItem Is Nothing Then Exit Sub
 
         Select Case e.KeyCode
             Case Keys.PageUp
