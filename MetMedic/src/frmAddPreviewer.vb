@@ -177,6 +177,7 @@ Public Class frmAddPreviewer
                     ' only when the registry path points to an existing file.
                     loc = Reg.GetValue("InstallDir", "") + "\Vlc.exe"
                     version = Reg.GetValue("Version", "")
+                    Reg.Close()
                 End If
 
                 If IO.File.Exists(loc) Then
@@ -227,6 +228,7 @@ Public Class frmAddPreviewer
                 Else
                     ' The empty value name reads the key's default value.
                     loc = Reg.GetValue("", "") + "\WinAmp.exe"
+                    Reg.Close()
                 End If
 
                 If IO.File.Exists(loc) Then
@@ -289,6 +291,7 @@ Public Class frmAddPreviewer
                     loc = ""
                 Else
                     loc = Reg.GetValue("InstallPath", "") + "\IsoBuster.exe"
+                    Reg.Close()
                 End If
 
                 If IO.File.Exists(loc) Then
