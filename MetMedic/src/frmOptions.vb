@@ -294,7 +294,7 @@ Public Class FrmOptions
         ' The entry leaves the Previewer store first. The row is then removed directly, without
         ' rebuilding the list.
         Previewer.Remove(CStr(LvPreviewers.SelectedItems(0).Tag))
-        LvPreviewers.FocusedItem.Remove()
+        LvPreviewers.SelectedItems(0).Remove()
     End Sub
 
     Private Sub LvPreviewers_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvPreviewers.SelectedIndexChanged
@@ -443,7 +443,7 @@ Public Class FrmOptions
                 ' TempDir is read from the [eMule] section of the client's preferences.ini. A
                 ' backslash is appended so the duplicate check below compares paths in one form.
                 TempDir = IniFile.ReadIniStringExternal(CurrentSearch, "eMule", "TempDir", "")
-                If Not TempDir.EndsWith("\") Then TempDir &= "\"
+                If TempDir.Length > 0 AndAlso Not TempDir.EndsWith("\") Then TempDir &= "\"
                 If IO.Directory.Exists(TempDir) And Array.IndexOf(Prefs.IniPartMet, TempDir) = -1 Then
                     AddPathArray(Prefs.IniPartMet, TempDir, True)
                     If IniVerbose Then Form1.DefInstance.LogEntry("TxtEmuleFolder.TextChanged: Found TempDir entry in preferences.ini file, Adding to combolist thingie: " & TempDir, True, False, "Alert..")
