@@ -30,8 +30,8 @@ Public Class frmReleases
         ' address to load.
         If strUrl.StartsWith("-") Then Exit Sub
 
-        ' Button1 is enabled again only in PopulateWindow, which also runs after a background
-        ' download finishes.
+        ' Button1 is enabled again in PopulateWindow, which also runs after a background
+        ' download finishes, or when loading fails below.
         Button1.Enabled = False
 
         Try
@@ -109,6 +109,8 @@ Public Class frmReleases
                 PopulateWindow(strUrl, strUrlData)
             End If
         Catch ex As Exception
+            Form1.DefInstance.LogEntry("FrmRelease: Error loading " & strUrl & ". Details: " & ex.Message, True, False, "Alert..")
+            Button1.Enabled = True
         End Try
     End Sub
 
@@ -118,6 +120,7 @@ Public Class frmReleases
         Dim CharEndIdx As Integer
         Dim CharKey As String
         Dim CharKeyChar As Char
+        Dim CharCode As Integer
         Dim ItemIdx As Integer
         Dim Title As String
         Dim Link As String
@@ -153,17 +156,19 @@ Public Class frmReleases
         'Perhaps it's a VB.Net bug, quite silly if it is.
         CharIdx = 1
         ' This replaces decimal character references with their character, e.g. "&#8211;" becomes
-        ' ChrW(8211). Afterwards the search continues from the old end index, past the inserted
-        ' character.
+        ' ChrW(8211). References that cannot be read are left as they are. Afterwards the search
+        ' continues just after the current position.
         Do
             CharIdx = PageData.IndexOf("&#", CharIdx)
             If CharIdx > -1 Then
                 CharEndIdx = PageData.IndexOf(";", CharIdx)
-                CharKey = PageData.Substring(CharIdx, (CharEndIdx + 1) - CharIdx)
-                CharKeyChar = ChrW(CType(PageData.Substring(CharIdx + 2, CharEndIdx - (CharIdx + 2)), Integer))
-                PageData = PageData.Remove(CharIdx, CharKey.Length)
-                PageData = PageData.Insert(CharIdx, CharKeyChar)
-                CharIdx = CharEndIdx
+                If CharEndIdx > -1 AndAlso Integer.TryParse(PageData.Substring(CharIdx + 2, CharEndIdx - (CharIdx + 2)), CharCode) AndAlso CharCode >= 0 AndAlso CharCode <= 65535 Then
+                    CharKey = PageData.Substring(CharIdx, (CharEndIdx + 1) - CharIdx)
+                    CharKeyChar = ChrW(CharCode)
+                    PageData = PageData.Remove(CharIdx, CharKey.Length)
+                    PageData = PageData.Insert(CharIdx, CharKeyChar)
+                End If
+                CharIdx = CharIdx + 1
             End If
         Loop Until CharIdx = -1
 
@@ -295,6 +300,7 @@ Public Class frmReleases
     Private Sub TreeView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeView1.DoubleClick
         ' A double click takes the same path as the Go! button, using the address that AfterSelect
         ' put in TxtPath.
+        If Not Button1.Enabled Then Exit Sub
         Button1_Click(New Object, New System.EventArgs)
     End Sub
 End Class

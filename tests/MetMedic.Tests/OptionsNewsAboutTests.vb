@@ -230,12 +230,12 @@ Public Class OptionsNewsAboutTests
                        StartForm1()
                        Using News As New frmReleases
                            Dim Populate As Action(Of String) = Sub(Data) News.GetType().GetMethod("PopulateWindow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(News, New Object() {"u", Data, False})
-                           Populate("<?xml?><rss><channel><title>Chan &amp; co</title><link>http://c/</link><description>A &#8211; B &quot;q&quot;</description>" &
+                           Populate("<?xml?><rss><channel><title>Chan &amp; co</title><link>http://c/</link><description>A &#8211; B &quot;q&quot; &#67;&#68; &#x45;</description>" &
                                     "<item><title>T1</title><link>http://c/1</link></item><item><title>T2</title><link>http://c/2</link></item>" &
                                     "<item><title>No link</title></item></channel></rss>")
                            Assert.Equal("Chan & co", News.LblTitle.Text)
                            Assert.Equal("http://c/", News.LnkLink.Text)
-                           Assert.Equal("A " & ChrW(8211) & " B ""q""", News.LblDescription.Text)
+                           Assert.Equal("A " & ChrW(8211) & " B ""q"" CD &#x45;", News.LblDescription.Text)
                            Assert.Equal({"T1|http://c/1", "T2|http://c/2"}, News.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(1).Text))
                            Populate("")
                            Assert.Equal(2, News.ListView1.Items.Count)
