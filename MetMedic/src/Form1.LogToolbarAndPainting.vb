@@ -453,9 +453,9 @@ Partial Friend Class Form1
 
 		' Grid lines come every 9500 * 1024 = 9,728,000 bytes, starting at byte 1. A
 		' 30,000,000-byte file gets lines at 1, 9,728,001, 19,456,001 and 29,184,001.
-		If MaxPR >= (9500 * 1024) Then
+		If MaxPR >= PartSize Then
 			Using GridPen As New Pen(Color.FromArgb(128, 255, 255, 255))
-				For I = 1 To MaxPR Step (9500 * 1024)
+				For I = 1 To MaxPR Step PartSize
 					Tmp = I * PicRatio
 					ProgBar.DrawLine(GridPen, CSng(Tmp), 0, CSng(Tmp), PbarArea.Height)
 				Next I
@@ -677,9 +677,9 @@ Partial Friend Class Form1
 
 		End If
 
-		If MaxPR >= (9500 * 1024) Then ' draw division grid if big file
+		If MaxPR >= PartSize Then ' draw division grid if big file
 			Using GridPen As New Pen(Color.FromArgb(128, 255, 255, 255))
-				For I = 1 To MaxPR Step (9500 * 1024)
+				For I = 1 To MaxPR Step PartSize
 					Dim x1 As Single = I * PicRatio
 					ProgBar.DrawLine(GridPen, x1, 0, x1, PbarArea.Height)
 				Next
