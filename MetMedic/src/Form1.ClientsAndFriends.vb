@@ -491,7 +491,7 @@ Partial Friend Class Form1
 
             ' Only header byte &HE is accepted. Any other value closes the file and aborts before
             ' the friend list is touched.
-            If Header <> &HE Then
+            If Header <> MetVersion.Friends Then
                 FileClose(FileHandle)
                 Result = MsgBox("Wrong Version", MsgBoxStyle.Exclamation, "Damn")
                 LogEntry("Friends: Bad file version, load aborted.", True, False, "Alert..")
