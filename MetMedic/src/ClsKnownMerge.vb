@@ -173,8 +173,8 @@ Public Class ClsKnownMerge
 
             End If
         Next KnownKey
-        ' Only a record not taken into an existing entry gets a new id and a slot; both lists are appended together
-        ' so position k in one still matches position k in the other.
+        ' Only a record not taken into an existing entry gets a new id and a slot; both lists are
+        ' appended together so position k in one still matches position k in the other.
         If Not Found Then
 
             TempParentCol = New Collection

@@ -167,7 +167,7 @@ Public Class ClsPartMet
                 PartMetCount += 1
             End If
         Finally
-        FileClose(PartMetEntry)
+            FileClose(PartMetEntry)
         End Try
     End Function
 
