@@ -476,7 +476,7 @@ Public Class ClsPartMetRecord
             ' clsPath is only set after a successful read; WriteFile falls back to it when given
             ' an empty name.
             clsPath = PartMetFileName
-            clsPartFileExists = System.IO.File.Exists(MetFile.StripDirFromString(PartMetFileName) & clsPartFileName)
+            clsPartFileExists = System.IO.File.Exists(MetFile.StripDirFromString(PartMetFileName) & PartFileName)
         End If
         Return LoadingError
     End Function
@@ -557,16 +557,16 @@ Public Class ClsPartMetRecord
             For i = 1 To clsGaps.Count
                 ' Sum of finish minus start over all gaps. Gaps 100..300 and 500..550 give 200 +
                 ' 50 = 250.
-                tmplng = tmplng + (clsGaps.Item(i).finish - clsGaps.Item(i).start)
+                tmplng = tmplng + (clsGaps.Item(i).Finish64 - clsGaps.Item(i).Start64)
             Next i
 
             ' With FileSize 1000 and gaps totalling 250 this gives 750.
-            ClsTransferedReal = CInt(FileSize - tmplng)
+            clsTransferredReal = FileSize - tmplng
             ' A fraction from 0 to 1: Transferred 400 of FileSize 1000 gives 0.4. The division is
             ' floating point, so FileSize 0 gives Infinity or NaN instead of an exception.
             ClsProgress = CSng((1 / FileSize) * Transferred)
             ' Same scale as progress: 750 of 1000 gives 0.75.
-            ClsCompression = CSng((1 / FileSize) * ClsTransferedReal)
+            ClsCompression = CSng((1 / FileSize) * clsTransferredReal)
 
         Catch ex As Exception
             tmpstr = "Known.met/Part.met: There was an error processing this .met file." & vbNewLine & _

@@ -32,7 +32,7 @@ Partial Friend Class Form1
             Exit Sub
         End If
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         FileType = GetFileType(PartMetDatabase.Item(SelDownload).FileName)
 
@@ -65,7 +65,7 @@ Partial Friend Class Form1
     Private Sub MnuDownResetPartialHashset_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuDownResetPartialHashset.Click
         Dim dTmp As ClsPartMetRecord
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         Try
             Result = MsgBox("Are you sure you want to delete the hashset from:" & vbCrLf & PartMetDatabase.Item(SelDownload).FileName, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Be Honest..")
@@ -96,7 +96,7 @@ Partial Friend Class Form1
         Dim dTmp As ClsPartMetRecord
         Dim TmpStr As String
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         Try
             TmpStr = InputBox("Enter a new Local File Name:", "...", PartMetDatabase.Item(SelDownload).FileName)
@@ -124,7 +124,7 @@ Partial Friend Class Form1
         Dim RecTmp As New ClsPartMetRecord
         Dim TargetTmp As String
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         ' This handler finds the record through the row's Tag. The others index PartMetDatabase
         ' with SelDownload directly.
@@ -329,7 +329,7 @@ Partial Friend Class Form1
         Dim TmpStr As String
         Dim MyData As DataObject
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         TmpStr = PartMetDatabase.Item(SelDownload).FileName
 
@@ -346,7 +346,7 @@ Partial Friend Class Form1
         Dim TmpStr As String
         Dim MyData As DataObject
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         TmpStr = PartMetDatabase.Item(SelDownload).PartFileName
 
@@ -362,7 +362,7 @@ Partial Friend Class Form1
         Dim TmpStr As String
         Dim MyData As DataObject
 
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub
 
         TmpStr = PartMetDatabase.Item(SelDownload).GetLink(False)
 
@@ -395,7 +395,7 @@ Partial Friend Class Form1
         If Not PicRange > 0 Then Exit Sub
 
         Dim Count As Integer = -1
-        Dim Counter As Integer
+        Dim Counter As Long
 
         ' The loop counts how many steps of 9728000 fit below the mouse's position scaled into
         ' PicRange. With a width of 200, X of 100 and PicRange of 30,000,000 the bound is
@@ -447,9 +447,9 @@ Partial Friend Class Form1
             ItemCount = -1
             Do
                 TmpStr2 = IpFilterfile.ReadLine
-                ' In VB a string equals Nothing when it is empty, so a blank line ends both the
-                ' count and the import, not only the end of the file.
-                If TmpStr2 = Nothing Then Exit Do
+                ' Only the end of the file ends the count and the import; a blank line is counted
+                ' and then refused as a bad line.
+                If TmpStr2 Is Nothing Then Exit Do
                 ItemCount = ItemCount + 1
             Loop
 
@@ -481,7 +481,7 @@ Partial Friend Class Form1
                 ThisPosition = 1 / ItemCount * Counter
                 ProgressBar.UpdateProgressBar(ThisPosition)
                 TmpStr2 = IpFilterfile.ReadLine
-                If TmpStr2 = Nothing Then Exit Do
+                If TmpStr2 Is Nothing Then Exit Do
                 IpFilterDataBase.AddItem(TmpStr2)
                 Counter = Counter + 1
             Loop
@@ -745,7 +745,7 @@ Partial Friend Class Form1
             IpFilterfile = New StreamReader(OpenFileDialog1.FileName)
             Do
                 TmpStr = IpFilterfile.ReadLine
-                If TmpStr = Nothing Then Exit Do
+                If TmpStr Is Nothing Then Exit Do
                 If PeerGuardian Then IpFilterDataBase.AddPeerGuardianItem(TmpStr) Else IpFilterDataBase.AddItem(TmpStr)
             Loop
             PopulateLvIpfilter()

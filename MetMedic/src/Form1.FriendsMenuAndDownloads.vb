@@ -457,11 +457,12 @@ Partial Friend Class Form1
                         NewFileName = StripDirFromString(TxtPartMet.Text)
 
                         i = 0
-                        ' This picks the lowest number whose .part name is free in the .part.met's
-                        ' folder, e.g. 000, 001, 002. Names past 999 grow to four digits.
+                        ' This picks the lowest number whose .part and .part.met names are both free
+                        ' in the .part.met's folder, e.g. 000, 001, 002. Names past 999 grow to four
+                        ' digits.
                         Do
                             FreeName = i.ToString.PadLeft(3, CChar("0"))
-                            If System.IO.File.Exists(NewFileName & FreeName & ".part") = False Then
+                            If System.IO.File.Exists(NewFileName & FreeName & ".part") = False And System.IO.File.Exists(NewFileName & FreeName & ".part.met") = False Then
                                 Exit Do
                             End If
                             i = i + 1
@@ -585,7 +586,7 @@ Partial Friend Class Form1
         Dim FileName As String
         Dim LocalFile As String
         ' This rejects the Integer.MaxValue sentinel left by a right-click on empty space.
-        If SelDownload < 0 Or SelDownload > LvDownLoads.Items.Count Then Exit Sub 'exit if no file selected
+        If SelDownload < 0 Or SelDownload > PartMetDatabase.ListCount Then Exit Sub 'exit if no file selected
         Dim CurrentItem As clsPreviewer.structPreviewer
         CurrentItem = Previewer.GetStructByName(CType(sender.text, String))
         Try

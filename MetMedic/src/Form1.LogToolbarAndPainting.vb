@@ -398,8 +398,8 @@ Partial Friend Class Form1
 		Dim PbarArea As RectangleF
 		Dim PicRatio As Single
 		Dim Tmp As Double
-		Dim I As Integer
-		Dim MaxPR As Integer
+		Dim I As Long
+		Dim MaxPR As Long
 		Dim Highlight As Boolean = (HighlightGap <> -1)
 		'-----------------------------------------------
 
@@ -411,8 +411,8 @@ Partial Friend Class Form1
 			Exit Sub
 		End If
 		If Id = -1 Then Id = CInt(LvDownLoads.SelectedItems(0).Tag)
-		' Id must lie between 0 and the number of download rows.
-		If Id < 0 Or Id > LvDownLoads.Items.Count Then
+		' Id must lie between 0 and the last record of the part.met database.
+		If Id < 0 Or Id > PartMetDatabase.ListCount Then
 			Exit Sub
 		End If
 		' This runs on every repaint. Repeated repaints of one file collapse into a single log row
@@ -427,19 +427,18 @@ Partial Friend Class Form1
 		Else
 			PbarArea = ProgBar.VisibleClipBounds
 			' PicRange is set to the file size, in bytes.
-			MaxPR = CInt(PartMetDatabase(Id).FileSize)
+			MaxPR = PartMetDatabase(Id).FileSize
 			' PicRatio is pixels per byte. With a 300-pixel bar and a 9,728,000-byte file, a gap
-			' starting at byte 4,864,000 is drawn from x = 150. CInt of a file size above
-			' 2,147,483,647 throws OverflowException.
+			' starting at byte 4,864,000 is drawn from x = 150.
 			PicRatio = PbarArea.Width / MaxPR
 			PicRange = MaxPR
 			'-------------------------------------------------
 			' Paint all Gaps from Gap arraylist.
 			'-------------------------------------------------
 			For I = 1 To PartMetDatabase(Id).Gaps.Count
-				GapArea.X = CSng(PicRatio * PartMetDatabase(Id).Gaps.Item(I).Start)
+				GapArea.X = CSng(PicRatio * PartMetDatabase(Id).Gaps.Item(I).Start64)
 				GapArea.Y = 0
-				GapArea.Width = CSng(PicRatio * (PartMetDatabase(Id).Gaps.Item(I).Finish - PartMetDatabase(Id).Gaps.Item(I).Start))
+				GapArea.Width = CSng(PicRatio * (PartMetDatabase(Id).Gaps.Item(I).Finish64 - PartMetDatabase(Id).Gaps.Item(I).Start64))
 				GapArea.Height = PbarArea.Height
 
 				If Highlight And (HighlightGap = I) Then
@@ -607,8 +606,8 @@ Partial Friend Class Form1
 	Public Sub PaintProgressBarPH(ByVal ProgBar As Graphics, Optional ByVal Id As Integer = -1, Optional ByVal HighlightGap As Integer = -1)
 		Dim PbarArea As RectangleF
 		Dim PicRatio As Single
-		Dim I As Integer
-		Dim MaxPR As Integer
+		Dim I As Long
+		Dim MaxPR As Long
 		Dim GapString As clsKnownMetRecord.strPartHistory
 
 		ProgBar.CompositingMode = Drawing2D.CompositingMode.SourceOver
@@ -629,7 +628,7 @@ Partial Friend Class Form1
 			ProgBar.Clear(Color.Black)
 
 			PbarArea = ProgBar.VisibleClipBounds
-			MaxPR = CInt(KnownMetDatabase(Id).FileSize)
+			MaxPR = KnownMetDatabase(Id).FileSize
 			PicRatio = PbarArea.Width / MaxPR
 
 			'--- ProgressBar range

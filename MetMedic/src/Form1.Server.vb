@@ -208,7 +208,7 @@ Partial Friend Class Form1
 
 	Private Sub MnuSmEditDetails_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMenuServerEditDescription.Click
 		Dim NewDescription As String
-		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > ServerBase.GetUpperBound(0) Then Exit Sub
 		NewDescription = InputBox("Enter a new description for the server:", "Edit Description", ServerBase(SelServer).Description)
         ' An empty answer, including Cancel, keeps the old description, so a description cannot be
         ' cleared here.
@@ -221,7 +221,7 @@ Partial Friend Class Form1
 
 	Private Sub MnuSmRename_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMenuServerEditName.Click
 		Dim NewNickname As String
-		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > ServerBase.GetUpperBound(0) Then Exit Sub
 		NewNickname = InputBox("Enter a new name for the server:", "Rename", ServerBase(SelServer).Name)
 		If NewNickname.Length = 0 Then Exit Sub
 		ServerBase(SelServer).Name = NewNickname
@@ -328,7 +328,7 @@ Partial Friend Class Form1
     End Sub
 		
 	Private Sub MnuServerClipboardCopyName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMenuServerClipboardCopyName.Click
-		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > ServerBase.GetUpperBound(0) Then Exit Sub
 		Dim ClipB As DataObject
 		Dim StrClipboard As String = ServerBase(SelServer).Name
 		ClipB = New DataObject
@@ -338,7 +338,7 @@ Partial Friend Class Form1
 	End Sub
 	
 	Private Sub MnuServerClipboardCopyDescription_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMenuServerClipboardCopyDescription.Click
-		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > ServerBase.GetUpperBound(0) Then Exit Sub
 		Dim ClipB As DataObject
 		Dim StrClipboard As String = ServerBase(SelServer).Description
 		ClipB = New DataObject
@@ -348,7 +348,7 @@ Partial Friend Class Form1
 	End Sub
 	
 	Private Sub MnuServerClipboardCopyLink_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMenuServerClipboardCopyLink.Click
-		If SelServer < 0 Or SelServer > LvServer.Items.Count Then Exit Sub
+		If SelServer < 0 Or SelServer > ServerBase.GetUpperBound(0) Then Exit Sub
 		Dim ClipB As DataObject
 		Dim StrClipboard As String = GenServerEd2kLink(ServerBase(SelServer))
 		ClipB = New DataObject

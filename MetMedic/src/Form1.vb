@@ -280,7 +280,7 @@ Partial Friend Class Form1
     ''' </summary>
     Public AviCPreviewIN As String
     Public AviCPreviewOUT As String
-    Public PicRange As Integer
+    Public PicRange As Long
     ''' <summary>
     ''' If this counter is incremented, Visual Basic's default overflow checking throws
     ''' OverflowException past 2,147,483,647 instead of wrapping round.

@@ -508,8 +508,8 @@ True, CriticalMissing, "Missing Shared Dirs..")
   ''' <summary>
   ''' Loads a clients.met into ClientMetBase, or merges it in when ClientMetBase already holds
   ''' records. Lists are used from index 1, and slot 0 stays empty. Returns 3 when the file is
-  ''' missing or refused, or when an exception other than end of stream occurs. Otherwise the
-  ''' function ends without a Return and gives 0.
+  ''' missing, refused or ends before its last record, or when another exception occurs.
+  ''' Otherwise the function ends without a Return and gives 0.
   ''' </summary>
   Function ReadClientMetFile(ByRef ClientMetBase As DatabaseClient, ByVal FileName As String) As Integer
     Dim DupCheck As Boolean
@@ -660,6 +660,8 @@ Top:
     Catch ex As System.IO.EndOfStreamException
 
       FileClose(CurClientNo)
+      Form1.DefInstance.LogEntry("Clients.met: The file ends before its last record. Nothing was loaded.", True, False, "Alert..")
+      Return 3
 
       'Permissions, disk error etc.
     Catch ex As Exception

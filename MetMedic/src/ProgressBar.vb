@@ -29,10 +29,10 @@ Module ProgressBar
             ProgPicture = ProgressBar
         End If
         ProgBar = ProgPicture.CreateGraphics
-        ProgressWidth = Form1.DefInstance.PicMainProgBar.Width
-        ProgressHeight = Form1.DefInstance.PicMainProgBar.Height
+        ProgressWidth = ProgPicture.Width
+        ProgressHeight = ProgPicture.Height
 
-        ProgBar.Clear(Form1.DefInstance.PicMainProgBar.BackColor)
+        ProgBar.Clear(ProgPicture.BackColor)
         ProgressOld = 0
         tmpStartColour = Color.FromArgb(Prefs.ProgressColourStart)
         tmpEndColour = Color.FromArgb(Prefs.ProgressColourEnd)

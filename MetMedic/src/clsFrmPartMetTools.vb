@@ -144,7 +144,7 @@ Public Class clsFrmPartMetTools
         Result = Form1.DefInstance.OpenFileDialog1.ShowDialog
         If Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         str = Form1.DefInstance.OpenFileDialog1.FileName
-        Prefs.PathLastUsedDir = System.IO.Path.GetFullPath(str)
+        Prefs.PathLastUsedDir = MetFile.StripDirFromString(str)
 
         If str.Length <> 0 And Not str.Equals(Chr(0)) Then
             TxtPath.Text = str
@@ -266,6 +266,7 @@ Public Class clsFrmPartMetTools
 
         indx = CmbFileListGapEditor.SelectedIndex
         If indx < 0 Or indx > PartMetDatabase.ListCount Then Exit Sub
+        If LvGaps.SelectedItems.Count = 0 Then Exit Sub
         GapNum = CInt(LvGaps.SelectedItems(0).Tag)
 
         ' The current values of gap GapNum are the defaults, and the values entered replace it.
@@ -420,8 +421,8 @@ Public Class clsFrmPartMetTools
         '*****create a gap data block collection*****
         tmp = 0
         ' The source's data blocks are the spaces between its sorted gaps. Example: gaps 100-199
-        ' and 500-599 give blocks 0-99 and 200-499, plus a tail block from 600 when 600 is below
-        ' FileSize.
+        ' and 500-599 give blocks 0-99 and 200-499, plus a tail block from 600 to FileSize - 1
+        ' when 600 is below FileSize.
         For i = 0 To SrcsplitList.Count - 1
             'if there is a gap between the start of the file and the next block
             If tmp < CType(SrcsplitList(i), clsGap).start Then
@@ -433,7 +434,7 @@ Public Class clsFrmPartMetTools
         Next i
         If tmp < pmrSrc.FileSize Then
             'add any gap at the end of the file
-            GapSplitList.Add(New clsGap(tmp, pmrSrc.FileSize, ""))
+            GapSplitList.Add(New clsGap(tmp, pmrSrc.FileSize - 1, ""))
         End If
 
         '*****create a gap data block collection*****
@@ -451,7 +452,7 @@ Public Class clsFrmPartMetTools
         Next i
         If tmp < pmrDest.FileSize Then
             'add any gap at the end of the file
-            GapSizeList.Add(New clsGap(tmp, pmrDest.FileSize, ""))
+            GapSizeList.Add(New clsGap(tmp, pmrDest.FileSize - 1, ""))
         End If
         If IniVerbose = True Then
             Dim logstr As String = "DownloadMerge: This is the source data block list before cutting." & vbNewLine
@@ -482,7 +483,7 @@ Public Class clsFrmPartMetTools
                 ElseIf (CType(GapSizeList(i), clsGap).finish > CType(GapSplitList(j), clsGap).start) And (CType(GapSizeList(i), clsGap).finish < CType(GapSplitList(j), clsGap).finish) Then
                     'if the end of the gap is within the source part block, then cut it
                     GapSplitList.Insert(j + 1, New clsGap(CType(GapSizeList(i), clsGap).finish + 1, CType(GapSplitList(j), clsGap).finish, ""))
-                    CType(GapSplitList(j), clsGap).finish = CType(GapSizeList(i), clsGap).start
+                    CType(GapSplitList(j), clsGap).finish = CType(GapSizeList(i), clsGap).finish
                 End If
                 j = j + 1
             Loop While j < GapSplitList.Count
@@ -573,8 +574,9 @@ Public Class clsFrmPartMetTools
                     'the gap by the data block amount.
                     CType(DestsplitList(i), clsGap).finish = CType(PartList(j), clsGap).start - 1
                 ElseIf (CType(PartList(j), clsGap).start = CType(DestsplitList(i), clsGap).start) And (CType(PartList(j), clsGap).finish = CType(DestsplitList(i), clsGap).finish) Then
-                    'if the part block covers the whole gap then remove the gap
-                    DestsplitList.RemoveAt(i)
+                    'if the part block covers the whole gap then remove the gap; the gap that
+                    'moves up into i is checked from the first block on the next pass
+                    DestsplitList.RemoveAt(i) : i -= 1 : Exit For
                 End If
             Next j
             i = i + 1

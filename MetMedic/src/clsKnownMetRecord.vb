@@ -297,7 +297,7 @@ Public Class clsKnownMetRecord
         Next
         ' Remember where the tag count goes. A zero is written there first and patched once we
         ' know how many tags were really written.
-        Dim pos2 As Integer = Seek(1)
+        Dim pos2 As Integer = Seek(FileNo)
         FilePut(FileNo, 0)
 
         'Number of Tags

@@ -372,12 +372,18 @@ Public Class FrmOptions
 
     Private Sub BtnAddHex1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddHex1.Click
         ' The hex box is parsed with the "&h" prefix, e.g. "09" adds a tab and "2C" adds a comma.
-        ' CInt throws on empty or non-hex text.
-        TxtDelim.Text &= Chr(CInt("&h" & TxtHexDelim.Text))
+        ' Empty or non-hex text adds nothing.
+        Try
+            TxtDelim.Text &= Chr(CInt("&h" & TxtHexDelim.Text))
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub BtnAddHex2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddHex2.Click
-        TxtNewline.Text &= Chr(CInt("&h" & TxtHexNew.Text))
+        Try
+            TxtNewline.Text &= Chr(CInt("&h" & TxtHexNew.Text))
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub TxtEmuleFolder_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtEmuleFolder.Leave

@@ -114,6 +114,16 @@ namespace FragView.Tests
         }
 
         [Fact]
+        public void AMissingFolder_IsNamedInTheStatusAndTheListStays()
+        {
+            Click("btnName_Click");
+            global::FragView.FragView.UserDir = Path.Combine(root, "gone");
+            Click("btnHTML_Click");
+            Assert.Equal(5, List().Length);
+            Assert.StartsWith("No such folder", Status());
+        }
+
+        [Fact]
         public void TypeButtons_AddAndRemoveTheirFiles()
         {
             Click("btnGraphics_Click");

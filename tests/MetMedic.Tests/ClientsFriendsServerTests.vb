@@ -387,6 +387,9 @@ Public Class ClientsFriendsServerTests
                 SelectRows(Main.LvServer, 0, 1)
                 Main.CMenuServerRemove.PerformClick()
                 Assert.Equal({"Third"}, Column(Main.LvServer, 1))
+                RightClick(Main, 0)
+                Through(Main, Sub() Main.CMenuServerEditName.PerformClick(), Typed:="Renamed")
+                Assert.Equal({"Renamed"}, Column(Main.LvServer, 1))
                 Main.CMenuServerClear.PerformClick()
                 Assert.Equal(0, Main.LvServer.Items.Count)
                 Assert.Equal(0, ServerBase.GetUpperBound(0))
@@ -456,7 +459,8 @@ Public Class ClientsFriendsServerTests
         Dim Bad As New Dictionary(Of String, Byte()) From {
             {"server.met", Recount(ServerMet(Nothing, ("10.1.2.3", "First", 500, 40)), 1000)},
             {"odd\emfriends.met", Recount(FriendsMet((Hash(2), 1, "A")), 500)},
-            {"odd\clients.met", ClientsMet(17, (Hash(2), 1, 1), (Hash(3), 1, 1), (Hash(4), 1, 1)).Concat({1, 2, 3, 4, 5}.Select(Function(b) CByte(b))).ToArray()}}
+            {"odd\clients.met", ClientsMet(17, (Hash(2), 1, 1), (Hash(3), 1, 1), (Hash(4), 1, 1)).Concat({1, 2, 3, 4, 5}.Select(Function(b) CByte(b))).ToArray()},
+            {"cut\clients.met", ClientsMet(17, (Hash(2), 1, 1), (Hash(3), 1, 1), (Hash(4), 1, 1)).Take(5 + 2 * 38 + 19).ToArray()}}
         WithFrame("server", "server.met", Bad,
             Sub(Main, Temp)
                 Assert.Equal(0, Main.LvServer.Items.Count)
@@ -471,6 +475,11 @@ Public Class ClientsFriendsServerTests
                 Main.CmbMainPath.Text = Temp.Item("odd\clients.met")
                 Assert.Equal({"Bugger"}, Through(Main, Sub() CallHandler(Main, "BtnClientsProcessFile_Click"), Answer:="No"))
                 Assert.Equal(0, ClientDatabase.List.GetUpperBound(0))
+                ' A file cut short within its last record is read on Yes, and its end is reported.
+                Main.CmbMainPath.Text = Temp.Item("cut\clients.met")
+                Assert.Equal({"Bugger"}, Through(Main, Sub() CallHandler(Main, "BtnClientsProcessFile_Click")))
+                Assert.Contains(Main.LvLog.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(2).Text.Contains("ends before its last record"))
+                Assert.DoesNotContain(Main.LvLog.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(2).Text.Contains("Client file loaded"))
             End Sub)
     End Sub
 

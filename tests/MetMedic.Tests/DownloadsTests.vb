@@ -154,7 +154,7 @@ Public Class DownloadsTests
                            Assert.False(File.Exists(T.Item("004.part.met.bak")))
                            Assert.Equal(4, Form1.DefInstance.LvDownLoads.Items.Count)
                            Dim Movie As ListViewItem = Row("My Holiday Movie.avi")
-                           Assert.Equal({"My Holiday Movie.avi", "28.6 MB", "19.0 MB", "0", "66.66%", "0", "Normal"}, Movie.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Take(7).Select(Function(s) s.Text))
+                           Assert.Equal({"My Holiday Movie.avi", "28.6 MB", "19.0 MB", "21.0 MB", "66.66%", "73.66%", "Normal"}, Movie.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Take(7).Select(Function(s) s.Text))
                            Assert.Equal({"001.part", "Movies", "Video"}, {Movie.SubItems(8).Text, Movie.SubItems(10).Text, Movie.SubItems(11).Text})
                            Assert.Equal(Color.FromArgb(255, 255, 0, 0), Movie.ForeColor)
                            Assert.Equal(Color.FromArgb(255, 0, 0, 255), Row("song.mp3").ForeColor)
@@ -171,6 +171,8 @@ Public Class DownloadsTests
         ResetSettings()
         Using T As New TempDir
             MakeFolder(T)
+            ' 3,000,000,000 bytes with a gap from 2,500,000,000 to its end, as unsigned 32-bit tag values.
+            PartMet(T.Item("007.part.met"), "big.iso", -1294967296, "007.part", 1000, {-1794967296, -1294967297})
             OnUiThread(Sub()
                            Scan(T, "No", "OK")
                            Row("My Holiday Movie.avi").Selected = True
@@ -184,6 +186,17 @@ Public Class DownloadsTests
                            CallHandler(Main, "PicDownloadsProgressBar_MouseHover")
                            CallHandler(Main, "PicDownloadsProgressBar_MouseMove", New MouseEventArgs(MouseButtons.None, 0, Main.Picture1.Width \ 2, 5, 0))
                            Assert.Equal("File Part:1", Main.ToolTip1.GetToolTip(Main.Picture1))
+
+                           Row("My Holiday Movie.avi").Selected = False
+                           Row("big.iso").Selected = True
+                           Using Bar As New Bitmap(300, 20), G As Graphics = Graphics.FromImage(Bar)
+                               CallHandler(Main, "ProgressBar_onPaint", New PaintEventArgs(G, New Rectangle(0, 0, 300, 20)))
+                               ' The grid's light lines come every pixel here, so data is greyish and the gap bluish.
+                               Dim Data As Color = Bar.GetPixel(240, 10), Gap As Color = Bar.GetPixel(260, 10)
+                               Assert.True(Math.Abs(CInt(Data.B) - Data.R) < 10 And CInt(Gap.B) - Gap.R > 100, Data.ToString & Gap.ToString)
+                           End Using
+                           CallHandler(Main, "PicDownloadsProgressBar_MouseMove", New MouseEventArgs(MouseButtons.None, 0, Main.Picture1.Width, 5, 0))
+                           Assert.Equal("File Part:308", Main.ToolTip1.GetToolTip(Main.Picture1))
                        End Sub)
         End Using
     End Sub
@@ -276,6 +289,16 @@ Public Class DownloadsTests
                            Saved.LoadfromFile(T.Item(Row("six.avi").SubItems(8).Text & ".met"))
                            Assert.Equal("six.avi", Saved.FileName)
                            Assert.Equal(Row("six.avi").SubItems(8).Text, PartMetDatabase(CInt(Row("six.avi").Tag)).PartFileName)
+
+                           ' With two rows gone, the record with the highest number is still renamed.
+                           RightClick(Row("not started.zip"))
+                           Menu("MnuDownloadsDelete_Click", "Yes")
+                           Dim Last As ListViewItem = Lv.Items.Cast(Of ListViewItem)().OrderBy(Function(i) CInt(i.Tag)).Last()
+                           Assert.True(CInt(Last.Tag) > Lv.Items.Count)
+                           RightClick(Last)
+                           Lv.FocusedItem = Last
+                           Menu("MnuDownChangeLocalFilename_Click", "=Late.avi")
+                           Assert.Equal("Late.avi", PartMetDatabase(CInt(Last.Tag)).FileName)
                        End Sub)
         End Using
     End Sub
@@ -297,6 +320,8 @@ Public Class DownloadsTests
                            Dim Rec As ClsPartMetRecord = PartMetDatabase(Src)
                            Tools.CmbFileListGapEditor.SelectedIndex = Src
                            WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapAdd_Click"), Replies("=0x10", "=200"))
+                           Tools.LvGaps.SelectedItems.Clear()
+                           CallHandler(Tools, "MnuGapEdit_Click")
                            Tools.LvGaps.Items(1).Selected = True
                            WithModalsDismissed(Sub() CallHandler(Tools, "MnuGapEdit_Click"), Replies("=100", "=400"))
                            Assert.Equal({"50000-99999", "100-400"}, Rec.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
@@ -320,6 +345,27 @@ Public Class DownloadsTests
                            Saved = New ClsPartMetRecord
                            Saved.LoadfromFile(T.Item("011.part.met"))
                            Assert.Equal(0, Saved.Gaps.Count)
+                           Assert.Equal(Tools.PicProgress.Width, ProgressBar.ProgressWidth)
+
+                           ' Back the other way, the complete download's last block ends at its last byte.
+                           WithModalsDismissed(Sub() CallHandler(Tools, "BtnMergeLeft_Click"), Replies("Yes"))
+                           Merged = File.ReadAllBytes(T.Item("010.part"))
+                           Assert.Equal(100000, Merged.Length)
+                           Assert.Equal(&H22, Merged(99999))
+                           Saved = New ClsPartMetRecord
+                           Saved.LoadfromFile(T.Item("010.part.met"))
+                           Assert.Equal(0, Saved.Gaps.Count)
+
+                           Dim Chosen As String = T.Item("010.part.met")
+                           WithModalsDismissed(Sub() CallHandler(Tools, "BtnBrowse_Click"),
+                               Function(Dialog)
+                                   Dim Field = Function(Name As String) GetType(FileDialog).GetField(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Form1.DefInstance.OpenFileDialog1)
+                                   CType(Field("fileNameComboBox"), ComboBox).Text = Chosen
+                                   Dialog.BeginInvoke(New Action(AddressOf CType(Field("openSaveButton"), Button).PerformClick))
+                                   Return True
+                               End Function)
+                           Assert.Equal(Chosen, Tools.TxtPath.Text)
+                           Assert.Equal(T.Folder & Path.DirectorySeparatorChar, Prefs.PathLastUsedDir)
                        End Sub)
         End Using
     End Sub
@@ -371,6 +417,12 @@ Public Class DownloadsTests
             Assert.Equal("001.part", Rec.PartFileName)
             ' Runs of at least 8 bytes (two zero words) become gaps; the 4-byte run does not.
             Assert.Equal({"4094-8196", "18998-19999"}, Rec.Gaps.Cast(Of clsGap)().Select(Function(g) g.Start & "-" & g.Finish))
+
+            ' A template numbered like the first free .part (002) is not written over: 003 is taken.
+            Part(T.Item("lost2.avi"), 20000, {})
+            PartMet(T.Item("002.part.met"), "lost2.avi", 20000, "002.part", 20000, {})
+            Assert.Equal({"Done"}, Recover(T.Item("lost2.avi"), T.Item("002.part.met"), "8"))
+            Assert.True(File.Exists(T.Item("003.part")) And File.Exists(T.Item("003.part.met")))
         End Using
     End Sub
 

@@ -15,6 +15,7 @@ Public Class IpFilterLogTests
         "192.168.000.000 - 192.168.000.255 , 200 , Home" & vbCrLf &
         "192.168.000.010 - 192.168.000.020 , 050 , Inner" & vbCrLf &
         "this is a bad line" & vbCrLf &
+        "" & vbCrLf &
         "# 001.001.001.001 - 001.001.001.010 , 100 , Commented" & vbCrLf &
         "172.016.000.000 - 172.016.000.099 , 010 , Left" & vbCrLf &
         "172.016.000.100 - 172.016.000.199 , 010 , Right" & vbCrLf
@@ -22,6 +23,7 @@ Public Class IpFilterLogTests
     Private Const GuardianP2p As String =
         "Org: one:001.002.003.000-001.002.003.255" & vbCrLf &
         "no colon here" & vbCrLf &
+        "" & vbCrLf &
         "Other:005.005.006.000-005.005.005.005" & vbCrLf
 
     ''' <summary>

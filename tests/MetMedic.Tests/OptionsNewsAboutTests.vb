@@ -246,6 +246,23 @@ Public Class OptionsNewsAboutTests
     End Sub
 
     <Fact>
+    Public Sub Options_HexButtonAddsTheCharacterAndAnEmptyBoxNothing()
+        ResetSettings()
+        OnUiThread(Sub()
+                       StartForm1()
+                       Using Opt As New FrmOptions
+                           Opt.Show()
+                           Opt.TxtDelim.Text = ""
+                           Opt.TxtHexDelim.Text = "2C"
+                           CallHandler(Opt, "BtnAddHex1_Click")
+                           Opt.TxtHexDelim.Text = ""
+                           CallHandler(Opt, "BtnAddHex1_Click")
+                           Assert.Equal(",", Opt.TxtDelim.Text)
+                       End Using
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Settings_SurviveASaveAndALoad()
         ResetSettings()
         OnUiThread(Sub()

@@ -142,8 +142,16 @@ namespace FragView
             this.WriteNewStatus("Compiling file list...");
             this.Refresh();
             // The FileList constructor builds the list at once. It throws if UserDir names a
-            // missing folder or is empty.
-            FileList fl = new FileList(UserDir, "*.*", Recurse);
+            // missing folder or is empty; the status bar then says so and the list stays as it is.
+            FileList fl = null;
+            try
+            {
+                fl = new FileList(UserDir, "*.*", Recurse);
+            }
+            catch (Exception ex)
+            {
+                this.WriteNewStatus(ex.Message);
+            }
             BuildFileList(fl);
         }
 
@@ -692,10 +700,15 @@ namespace FragView
                 }
 
                 //finally add the files found in this dir:
+                try
                 {
                     FileInfo[] Files = DirInfo.GetFiles(_Pattern);
                     foreach (FileInfo fi in Files)
                         _Files.Add(fi.FullName);
+                }
+                catch(System.UnauthorizedAccessException)
+                {
+                    // ignore
                 }
             }
 
