@@ -283,6 +283,10 @@ Public Class KnownMetTests
                                               End Function)
             Assert.Equal({2, 2, 0}, shown)
             Assert.Equal({"0-11 (3)", "5-9 (7)"}, history)
+            ' Selecting it draws its part history, also at a size past 2 GB.
+            KnownMetDatabase.Item(CInt(Row("notes.txt").Tag)).FileSize = 3000000000L
+            SelectOnly("song.mp3")
+            SelectOnly("notes.txt")
             SelectOnly("missing.iso")
             Click("MenuKmetEditEntry_Click", Function(fm)
                                                   Member(fm, "TxtFileName").Text = "found.iso"
